@@ -1,0 +1,66 @@
+Option Explicit On
+Option Strict On
+Imports DEinSE.DEinSEModul
+Imports Microsoft.Win32
+
+Module DEinSE_Print_HSM35
+
+    ''' <summary>
+    ''' This converter takes its output location from per-user registry settings, not from PrintOut.
+    ''' Those settings are saved, overwritten for this job, and written back afterwards.
+    ''' </summary>
+    Friend Sub HSM35(ByVal SEDftDoc As SolidEdgeDraft.DraftDocument, ByVal Printername As String, ByVal OutputFileName As String, ByVal Orientation As Integer, ByVal PaperSize As Integer, ByVal Black As Boolean)
+
+        ' printing from Solid Edge using converter by HSM Computersysteme GmbH (www.hsm.eu) version 3.50
+        ' Redirect printing to a file output
+        Dim RegKeyHSMCNV As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\HSM\35\Settings", True)
+        ' Without the settings key, nothing is printed.
+        If RegKeyHSMCNV Is Nothing Then Exit Sub
+
+        ' Absent values read as these defaults, and the restore below then writes them back as
+        ' real values.
+        Dim Pvar0 As Integer = CType(RegKeyHSMCNV.GetValue("Output Mode", 1), Integer)
+        Dim Pvar1 As Integer = CType(RegKeyHSMCNV.GetValue("Disable Dialog", 1), Integer)
+        Dim Pvar2 As Integer = CType(RegKeyHSMCNV.GetValue("PDF Output", 0), Integer)
+        Dim Pvar3 As Integer = CType(RegKeyHSMCNV.GetValue("Use Source Name", 0), Integer)
+        Dim Pvar4 As Integer = CType(RegKeyHSMCNV.GetValue("AutoGenerate", 0), Integer)
+        Dim Pvar5 As String = CType(RegKeyHSMCNV.GetValue("Output Directory", ""), String)
+        Dim Pvar6 As String = CType(RegKeyHSMCNV.GetValue("Output File", ""), String)
+        Dim Pvar7 As String = CType(RegKeyHSMCNV.GetValue("Output Application", ""), String)
+
+        RegKeyHSMCNV.SetValue("Output Mode", 1)
+        RegKeyHSMCNV.SetValue("Disable Dialog", 1)
+        ' Only .pdf and .tif set PDF Output; any other extension keeps the value already stored.
+        Select Case IO.Path.GetExtension(OutputFileName).ToLower
+
+            Case ".pdf"
+                RegKeyHSMCNV.SetValue("PDF Output", 1)
+            Case ".tif"
+                RegKeyHSMCNV.SetValue("PDF Output", 0)
+
+        End Select
+        RegKeyHSMCNV.SetValue("Use Source Name", 0)
+        RegKeyHSMCNV.SetValue("AutoGenerate", 0)
+        RegKeyHSMCNV.SetValue("Output Directory", IO.Path.GetDirectoryName(OutputFileName))
+        RegKeyHSMCNV.SetValue("Output File", IO.Path.GetFileName(OutputFileName))
+        RegKeyHSMCNV.SetValue("Output Application", "")
+
+        ' Print-to-file is off here; the output location comes from the Output Directory and
+        ' Output File values set above.
+        SEDftDoc.PrintOut(Printername, 1, Orientation, FormatKonstante(Printername, PaperSize), 1.0, False, "", 2, , Black)
+        ' The settings are only written back after this wait of up to one minute, so the job still
+        ' uses the values set above.
+        Call WaitForFile(OutputFileName, New TimeSpan(0, 1, 0))
+
+        RegKeyHSMCNV.SetValue("Output Mode", Pvar0)
+        RegKeyHSMCNV.SetValue("Disable Dialog", Pvar1)
+        RegKeyHSMCNV.SetValue("PDF Output", Pvar2)
+        RegKeyHSMCNV.SetValue("Use Source Name", Pvar3)
+        RegKeyHSMCNV.SetValue("AutoGenerate", Pvar4)
+        RegKeyHSMCNV.SetValue("Output Directory", Pvar5)
+        RegKeyHSMCNV.SetValue("Output File", Pvar6)
+        RegKeyHSMCNV.SetValue("Output Application", Pvar7)
+
+    End Sub
+
+End Module
