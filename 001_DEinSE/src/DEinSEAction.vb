@@ -52,16 +52,16 @@ Class DEinSEAction
         Try
 
             Select Case CommandID
-                Case DEinSEModul.Commands.ActivateCheck
+                Case DEinSEModul.Commands.erzeugen
                     Dim Generate As New GenerateFiles
                     ' DirectCast throws when the active document is not a SolidEdgeDocument; the
                     ' Catch below shows that message.
                     Generate.f(DirectCast(DEinSEModul.SEApp.ActiveDocument, SolidEdgeDocument), DEinSEModul.CallTyp.button)
-                Case DEinSEModul.Commands.InsertBoughtInPart
+                Case DEinSEModul.Commands.waehlen
                     MarkActiveConfigurationEntries()
-                Case DEinSEModul.Commands.FileConfiguration
+                Case DEinSEModul.Commands.konfigurieren
                     Configure()
-                Case DEinSEModul.Commands.Version
+                Case DEinSEModul.Commands.about
                     About()
             End Select
 

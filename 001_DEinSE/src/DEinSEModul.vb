@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Runtime.InteropServices
-Imports SolidEdgeFramework
 Imports SolidEdgeConstants
 Imports Microsoft.Win32
 
@@ -270,6 +269,239 @@ Friend Module DEinSEModul
     End Sub
 
     ''' <summary>
+    ''' Orientation constants of the old printer object: portrait 1, landscape 2.
+    ''' </summary>
+    Public Const vbPRORPortrait As Integer = 1
+    Public Const vbPRORLandscape As Integer = 2
+
+    ''' <summary>
+    ''' Whether the selection Auswahl makes an output: its usage entry for that name, or its Active
+    ''' flag when it has none.
+    ''' </summary>
+    Friend Function Verwendet(ByVal Usage() As UsageValue, ByVal Active As Boolean, ByVal Auswahl As String) As Boolean
+        If Usage IsNot Nothing Then
+            For Each u As UsageValue In Usage
+                If Auswahl.Equals(u.Id) Then Return u.Use
+            Next
+        End If
+        Return Active
+    End Function
+
+    ''' <summary>
+    ''' Whether an output is made now: never when inactive; after a save only with OnSave, before a
+    ''' close only with OnClose, on the button always. With FFreleased or FFfixed set, only while the
+    ''' document's status is released or fixed (baselined).
+    ''' </summary>
+    Friend Function DoIt(ByVal Active As Boolean, ByVal OnSave As Boolean, ByVal OnClose As Boolean, ByVal SEDoc As SolidEdgeFramework.SolidEdgeDocument,
+                         ByVal FFreleased As Boolean, ByVal FFfixed As Boolean, ByVal CT As CallTyp) As Boolean
+        If Not Active Then Return False
+        If CT = CallTyp.save And Not OnSave Then Return False
+        If CT = CallTyp.close And Not OnClose Then Return False
+        If FFreleased Or FFfixed Then
+            Dim Status As DocumentStatus = SEDoc.SummaryInfo.Status
+            Return (FFreleased And Status = DocumentStatus.igStatusReleased) Or (FFfixed And Status = DocumentStatus.igStatusBaselined)
+        End If
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Replaces the placeholders that TargetControl offers, in German and in the user's language,
+    ''' with the document's values. &lt;DeleteOldRevisions&gt; is dropped.
+    ''' </summary>
+    Private Function Platzhalter(ByVal Text As String, ByVal SEDoc As SolidEdgeFramework.SolidEdgeDocument, ByVal Revision As String) As String
+        If Text Is Nothing Then Return ""
+        Dim Dateiname As String = SEDoc.FullName.Substring(SEDoc.FullName.LastIndexOf("\") + 1)
+        If Dateiname.LastIndexOf(".") > 0 Then Dateiname = Dateiname.Substring(0, Dateiname.LastIndexOf("."))
+        Dim OhneRevision As String = Dateiname
+        If Revision.Length > 0 AndAlso OhneRevision.EndsWith(Revision) Then OhneRevision = OhneRevision.Substring(0, OhneRevision.Length - Revision.Length).TrimEnd("-"c, "_"c, " "c, "."c)
+        With SEDoc.SummaryInfo
+            ' The longer name first, so <Dateiname ohne Revision> is not taken for <Dateiname>.
+            For Each Wert As String() In New String()() {
+                    New String() {"66", "Dateiname ohne Revision", OhneRevision},
+                    New String() {"61", "Dateiname", Dateiname},
+                    New String() {"60", "Artikelnummer", .PartNumber},
+                    New String() {"63", "Projektname", .ProjectName},
+                    New String() {"64", "Dokumentnummer", .DocumentNumber},
+                    New String() {"65", "Titel", .Title},
+                    New String() {"62", "Revision", Revision}}
+                Text = Text.Replace("<" & Wert(1) & ">", Wert(2))
+                If trans IsNot Nothing Then Text = Text.Replace("<" & trans.late(CInt(Wert(0)), Wert(1)) & ">", Wert(2))
+            Next
+        End With
+        Return Text.Replace("<DeleteOldRevisions>", "")
+    End Function
+
+    ''' <summary>
+    ''' The output's full path: the target's folder, the name from FilenameFrom, _Blattname when
+    ''' given, and the extension up to its first space (".pdf (3d)" makes a .pdf). Without a target
+    ''' kind the folder is asked; cancelling gives "". With &lt;DeleteOldRevisions&gt; the files of
+    ''' the same name made for other revisions are deleted.
+    ''' </summary>
+    Friend Function Ziel(ByVal SEDoc As SolidEdgeFramework.SolidEdgeDocument, ByVal Target As Target, ByVal Blattname As String, ByVal Extension As String) As String
+        Dim DokOrdner As String = SEDoc.FullName.Substring(0, Math.Max(0, SEDoc.FullName.LastIndexOf("\")))
+        Dim Revision As String = SEDoc.SummaryInfo.RevisionNumber
+        Dim Ordner As String
+        If Target.Current IsNot Nothing Then
+            Ordner = DokOrdner & "\" & Platzhalter(Target.Current.Subdir, SEDoc, Revision).Trim("\"c)
+        ElseIf Target.Fixed IsNot Nothing Then
+            Ordner = Platzhalter(Target.Fixed.Directory, SEDoc, Revision)
+        ElseIf Target.Structured IsNot Nothing Then
+            Dim Relativ As String = ""
+            Dim Quelle As String = Target.Structured.Sourceroot.TrimEnd("\"c)
+            If DokOrdner.StartsWith(Quelle, StringComparison.OrdinalIgnoreCase) Then Relativ = DokOrdner.Substring(Quelle.Length)
+            Ordner = Platzhalter(Target.Structured.Targetroot, SEDoc, Revision).TrimEnd("\"c) & Relativ
+        Else
+            Ordner = InputBox.InputPath(trans, trans.late(74, "Verzeichnis für die Ausgabe:"), True, "DEinSE " & trans.late(55, "Abfragen"), DokOrdner)
+            If String.IsNullOrEmpty(Ordner) Then Return ""
+        End If
+        Ordner = Ordner.TrimEnd("\"c)
+
+        Dim Anhang As String = If(String.IsNullOrEmpty(Blattname), "", "_" & Blattname) & Extension.Split(" "c)(0)
+        Dim Muster As String = If(String.IsNullOrEmpty(Target.FilenameFrom), "<Dateiname>", Target.FilenameFrom)
+        Dim Name As String = Platzhalter(Muster, SEDoc, Revision)
+
+        If Muster.Contains("<DeleteOldRevisions>") AndAlso Directory.Exists(Ordner) Then
+            ' Every file whose name differs from this one in the revision only.
+            Dim Andere As String = Platzhalter(Muster, SEDoc, ChrW(1)).Replace(ChrW(1), "*") & Anhang
+            For Each Alt As String In Directory.GetFiles(Ordner, Andere)
+                If Not Path.GetFileName(Alt).Equals(Name & Anhang) Then File.Delete(Alt)
+            Next
+        End If
+        Return Ordner & "\" & Name & Anhang
+    End Function
+
+    ''' <summary>
+    ''' Clears the way for a new output: false for "" or when the old file cannot be deleted; else
+    ''' deletes the old file, creates the folder and returns true.
+    ''' </summary>
+    Friend Function ZielLoeschenUndVerzeichnisAnlegen(ByVal Ziel As String) As Boolean
+        If String.IsNullOrEmpty(Ziel) Then Return False
+        Try
+            If File.Exists(Ziel) Then File.Delete(Ziel)
+            Directory.CreateDirectory(Ziel.Substring(0, Math.Max(0, Ziel.LastIndexOf("\"))))
+        Catch ex As Exception
+            Err("Target not cleared " & Ziel & ": " & ex.Message)
+            Return False
+        End Try
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Records a made file in the document's properties, under DEinSE and the file's name.
+    ''' </summary>
+    Friend Sub zusDokuEintragen(ByVal Ziel As String, ByVal SEDoc As SolidEdgeFramework.SolidEdgeDocument, ByVal CT As CallTyp)
+        SEDoc.CustomProperties("DEinSE " & Ziel.Substring(Ziel.LastIndexOf("\") + 1)) = Ziel
+        Msg("made by " & CT.ToString & ": " & Ziel)
+    End Sub
+
+    ''' <summary>
+    ''' Paper data of a sheet: orientation (vbPRORPortrait or vbPRORLandscape), size 0 to 4 for A0 to
+    ''' A4, width and height in inches and the sheet's name.
+    ''' </summary>
+    Friend Structure Blatt
+        Dim Orientation As Integer
+        Dim BlattSize As Integer
+        Dim inchWidth As Double
+        Dim inchHeight As Double
+        Dim Blattname As String
+    End Structure
+
+    ''' <summary>
+    ''' Long sides of A0 to A4 in mm, each followed by its short side.
+    ''' </summary>
+    Private ReadOnly DINSeite() As Double = {1189, 841, 594, 420, 297, 210}
+
+    ''' <summary>
+    ''' Sets the size of an A0 to A4 format in inches by the orientation; SE keeps the sheet's own size.
+    ''' </summary>
+    Friend Function DINFormatNachInch(ByVal B As Blatt, ByVal Format As FormatEnum) As Blatt
+        If Format = FormatEnum.SE Then Return B
+        B.BlattSize = CInt(Format) - CInt(FormatEnum.A0)
+        Dim Lang As Double = DINSeite(B.BlattSize) / 25.4
+        Dim Kurz As Double = DINSeite(B.BlattSize + 1) / 25.4
+        If B.Orientation = vbPRORPortrait Then
+            B.inchWidth = Kurz
+            B.inchHeight = Lang
+        Else
+            B.inchWidth = Lang
+            B.inchHeight = Kurz
+        End If
+        Return B
+    End Function
+
+    ''' <summary>
+    ''' The active sheet's data; its size is the smallest A format that holds it, or Format's size.
+    ''' </summary>
+    Friend Function DasBlatt(ByVal SEDFTDoc As SolidEdgeDraft.DraftDocument, ByVal BlattName As String, ByVal Format As FormatEnum) As Blatt
+        Dim B As Blatt
+        Dim Sheet As SolidEdgeDraft.Sheet = SEDFTDoc.ActiveSheet
+        B.Blattname = Sheet.Name
+        B.inchWidth = Sheet.SheetSetup.SheetWidth / 0.0254
+        B.inchHeight = Sheet.SheetSetup.SheetHeight / 0.0254
+        B.Orientation = If(B.inchWidth >= B.inchHeight, vbPRORLandscape, vbPRORPortrait)
+        Dim LangMM As Double = Math.Max(B.inchWidth, B.inchHeight) * 25.4
+        For Groesse As Integer = 4 To 0 Step -1
+            B.BlattSize = Groesse
+            If LangMM <= DINSeite(Groesse) + 1 Then Exit For
+        Next
+        Return DINFormatNachInch(B, Format)
+    End Function
+
+    ''' <summary>
+    ''' The printer's paper-size number for A0 to A4 (BlattSize 0 to 4); 0 when it has none.
+    ''' </summary>
+    Friend Function FormatKonstante(ByVal Printername As String, ByVal BlattSize As Integer) As Integer
+        Dim Drucker As New System.Drawing.Printing.PrinterSettings With {.PrinterName = Printername}
+        For Each Papier As System.Drawing.Printing.PaperSize In Drucker.PaperSizes
+            If Papier.PaperName.StartsWith("A" & BlattSize) Then Return Papier.RawKind
+        Next
+        Return 0
+    End Function
+
+    ''' <summary>
+    ''' True, unless OnlyIfUptodate is set and a drawing view of the sheet concerned (the named one,
+    ''' else the active one) is out of date.
+    ''' </summary>
+    Friend Function DFTRaus(ByVal SEDFTDoc As SolidEdgeDraft.DraftDocument, ByVal OnlyIfUptodate As Boolean, ByVal BlattName As String) As Boolean
+        If Not OnlyIfUptodate Then Return True
+        Dim Sheet As SolidEdgeDraft.Sheet = SEDFTDoc.ActiveSheet
+        For i As Integer = 1 To SEDFTDoc.Sheets.Count
+            If Not String.IsNullOrEmpty(BlattName) AndAlso SEDFTDoc.Sheets.Item(i).Name.ToLower.Equals(BlattName.ToLower) Then Sheet = SEDFTDoc.Sheets.Item(i)
+        Next
+        For i As Integer = 1 To Sheet.DrawingViews.Count
+            If Not Sheet.DrawingViews.Item(i).IsUpToDate Then Return False
+        Next
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' The active sheet window and what PrepareSheetWindow changes in it.
+    ''' </summary>
+    Friend Structure MySheetWindow
+        Dim s As SolidEdgeDraft.SheetWindow
+        Dim Sheet As SolidEdgeDraft.Sheet
+        Dim ZoomLevel As Double
+    End Structure
+
+    ''' <summary>
+    ''' Shows the sheet in the active sheet window, fitted; ResetSheetWindow puts the window back.
+    ''' </summary>
+    Friend Function PrepareSheetWindow(ByVal SEDFTDoc As SolidEdgeDraft.DraftDocument, ByVal Sheet As SolidEdgeDraft.Sheet, ByVal inchWidth As Double, ByVal inchHeight As Double) As MySheetWindow
+        Dim w As MySheetWindow
+        w.s = SEApp.ActiveWindow
+        w.Sheet = w.s.ActiveSheet
+        w.ZoomLevel = w.s.ZoomLevel
+        w.s.ActiveSheet = Sheet
+        w.s.Fit()
+        Return w
+    End Function
+
+    Friend Sub ResetSheetWindow(ByVal w As MySheetWindow)
+        w.s.ActiveSheet = w.Sheet
+        w.s.ZoomLevel = w.ZoomLevel
+    End Sub
+
+    ''' <summary>
     ''' Enum für Applikationskommandos
     ''' </summary>
     Friend Enum Commands
@@ -288,3 +520,19 @@ Friend Module DEinSEModul
         close
     End Enum
 End Module
+
+''' <summary>
+''' The settings of the installed printers.
+''' </summary>
+Friend Class Win32PrinterSettings
+    ''' <summary>
+    ''' The printer's driver name, as Windows keeps it in the registry; "" when it is unknown.
+    ''' </summary>
+    Friend Function DeviceName(ByVal Printername As String) As String
+        Dim Key As RegistryKey = Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\Print\Printers\" & Printername, False)
+        If Key Is Nothing Then Return ""
+        Dim Treiber As String = CStr(Key.GetValue("Printer Driver", ""))
+        Key.Close()
+        Return Treiber
+    End Function
+End Class

@@ -629,7 +629,7 @@ Friend Class KonfigForm
         Dim o As New SaveAsPicture2D With {.AutoGenerate = DefaultAutoGernerate(), _
                                            .DraftOptions = DefaultDraftOptions(), _
                                            .Extension = ".jpg", _
-                                           .Format = FormatEnum.AutoCAD, _
+                                           .Format = FormatEnum.SE, _
                                            .DPI = 150, _
                                            .Target = DefaultTarget(), _
                                            .Active = True, _
@@ -641,7 +641,7 @@ Friend Class KonfigForm
         Dim o As New PrintToFile2D With {.AutoGenerate = DefaultAutoGernerate(), _
                                          .DraftOptions = DefaultDraftOptions(), _
                                          .Extension = ".ps", _
-                                         .Format = FormatEnum.AutoCAD, _
+                                         .Format = FormatEnum.SE, _
                                          .Printername = "", _
                                          .Target = DefaultTarget(), _
                                          .Active = True, _
@@ -674,7 +674,7 @@ Friend Class KonfigForm
     Private Function DefaultPrintToFile3D() As PrintToFile3D
         Dim o As New PrintToFile3D With {.AutoGenerate = DefaultAutoGernerate(), _
                                          .Extension = ".ps", _
-                                         .Format = FormatEnum.AutoCAD, _
+                                         .Format = FormatEnum.SE, _
                                          .Printername = "", _
                                          .Target = DefaultTarget(), _
                                          .Active = True, _

@@ -14,16 +14,16 @@ Public Class KonfigFormDFT
     Private Class ExportOutputListItem
         Inherits OutputListItem
 
-        Private _data As DEinSE.ExportOutput
-        Public Property Data() As DEinSE.ExportOutput
+        Private _data As DEinSE.SaveAsFile2D
+        Public Property Data() As DEinSE.SaveAsFile2D
             Get
                 Return _data
             End Get
-            Set(ByVal v As DEinSE.ExportOutput)
+            Set(ByVal v As DEinSE.SaveAsFile2D)
                 _data = v
             End Set
         End Property
-        Public Sub New(ByVal o As DEinSE.ExportOutput)
+        Public Sub New(ByVal o As DEinSE.SaveAsFile2D)
             _data = o
         End Sub
 
@@ -37,16 +37,16 @@ Public Class KonfigFormDFT
     Private Class SaveAsPictureOutputListItem
         Inherits OutputListItem
 
-        Private _data As DEinSE.SaveAsPictureDraft
-        Public Property Data() As DEinSE.SaveAsPictureDraft
+        Private _data As DEinSE.SaveAsPicture2D
+        Public Property Data() As DEinSE.SaveAsPicture2D
             Get
                 Return _data
             End Get
-            Set(ByVal v As DEinSE.SaveAsPictureDraft)
+            Set(ByVal v As DEinSE.SaveAsPicture2D)
                 _data = v
             End Set
         End Property
-        Public Sub New(ByVal o As DEinSE.SaveAsPictureDraft)
+        Public Sub New(ByVal o As DEinSE.SaveAsPicture2D)
             _data = o
         End Sub
 
@@ -60,16 +60,16 @@ Public Class KonfigFormDFT
     Private Class PrinterOutputListItem
         Inherits OutputListItem
 
-        Private _data As DEinSE.PrinterOutput
-        Public Property Data() As DEinSE.PrinterOutput
+        Private _data As DEinSE.PrintToFile2D
+        Public Property Data() As DEinSE.PrintToFile2D
             Get
                 Return _data
             End Get
-            Set(ByVal v As DEinSE.PrinterOutput)
+            Set(ByVal v As DEinSE.PrintToFile2D)
                 _data = v
             End Set
         End Property
-        Public Sub New(ByVal o As DEinSE.PrinterOutput)
+        Public Sub New(ByVal o As DEinSE.PrintToFile2D)
             _data = o
         End Sub
 
@@ -80,7 +80,7 @@ Public Class KonfigFormDFT
         End Property
     End Class
 
-    Private _config As DEinSEGlobalConfig
+    Private _config As Config
 
 
     ''' <summary>
@@ -88,7 +88,7 @@ Public Class KonfigFormDFT
     ''' truth while the dialog is open. Data must have been set to a non-Nothing config before it is
     ''' read.
     ''' </summary>
-    Public Overloads Property Data() As DEinSE.DEinSEGlobalConfig
+    Public Overloads Property Data() As DEinSE.Config
         Get
             Dim ex As New ArrayList
             Dim sap As New ArrayList
@@ -109,15 +109,15 @@ Public Class KonfigFormDFT
             ' A config loaded without a Draft section gets one here. An empty list then writes
             ' zero-length arrays, not Nothing.
             If (_config.Draft Is Nothing) Then
-                _config.Draft = New DEinSEGlobalConfigDraft
+                _config.Draft = New ConfigDraft
             End If
-            _config.Draft.Export = CType(ex.ToArray(GetType(DEinSE.ExportOutput)), ExportOutput())
-            _config.Draft.SaveAsPicture = CType(sap.ToArray(GetType(DEinSE.SaveAsPictureDraft)), SaveAsPictureDraft())
-            _config.Draft.Printer = CType(po.ToArray(GetType(DEinSE.PrinterOutput)), PrinterOutput())
+            _config.Draft.SaveAsFile2D = CType(ex.ToArray(GetType(DEinSE.SaveAsFile2D)), SaveAsFile2D())
+            _config.Draft.SaveAsPicture2D = CType(sap.ToArray(GetType(DEinSE.SaveAsPicture2D)), SaveAsPicture2D())
+            _config.Draft.PrintToFile2D = CType(po.ToArray(GetType(DEinSE.PrintToFile2D)), PrintToFile2D())
             ' The same config instance passed to the setter is returned, changed in place.
             Return _config
         End Get
-        Set(ByVal Value As DEinSE.DEinSEGlobalConfig)
+        Set(ByVal Value As DEinSE.Config)
             ' Stored before the Nothing checks, so the getter returns this object even when it has
             ' no Draft.
             _config = Value
@@ -126,18 +126,18 @@ Public Class KonfigFormDFT
 
             ' Each of the three arrays may be Nothing independently. A missing one just adds no
             ' items.
-            If (Not Value.Draft.Export Is Nothing) Then
-                For Each o As ExportOutput In Value.Draft.Export
+            If (Not Value.Draft.SaveAsFile2D Is Nothing) Then
+                For Each o As SaveAsFile2D In Value.Draft.SaveAsFile2D
                     Me.AddListItem(New ExportOutputListItem(o))
                 Next
             End If
-            If (Not Value.Draft.SaveAsPicture Is Nothing) Then
-                For Each o As SaveAsPictureDraft In Value.Draft.SaveAsPicture
+            If (Not Value.Draft.SaveAsPicture2D Is Nothing) Then
+                For Each o As SaveAsPicture2D In Value.Draft.SaveAsPicture2D
                     Me.AddListItem(New SaveAsPictureOutputListItem(o))
                 Next
             End If
-            If (Not Value.Draft.Printer Is Nothing) Then
-                For Each o As PrinterOutput In Value.Draft.Printer
+            If (Not Value.Draft.PrintToFile2D Is Nothing) Then
+                For Each o As PrintToFile2D In Value.Draft.PrintToFile2D
                     Me.AddListItem(New PrinterOutputListItem(o))
                 Next
             End If
@@ -237,8 +237,8 @@ Public Class KonfigFormDFT
         Next
     End Sub
 
-    Private Function DefaultAutoGernerate() As DEinSE.PrinterOutputAutoGenerate
-        Dim ag As New DEinSE.PrinterOutputAutoGenerate()
+    Private Function DefaultAutoGernerate() As DEinSE.AutoGenerate
+        Dim ag As New DEinSE.AutoGenerate()
         ' New jobs do not run automatically on save or close until the user enables it.
         ag.OnClose = False
         ag.OnSave = False
@@ -262,8 +262,8 @@ Public Class KonfigFormDFT
     ''' All three defaults share the same auto-generate, draft-option and target settings. They
     ''' differ only in extension, format and format-specific fields.
     ''' </summary>
-    Private Function DefaultExportOutput() As DEinSE.ExportOutput
-        Dim res As New DEinSE.ExportOutput()
+    Private Function DefaultExportOutput() As DEinSE.SaveAsFile2D
+        Dim res As New DEinSE.SaveAsFile2D()
         res.AutoGenerate = DefaultAutoGernerate()
         res.DraftOptions = DefaultDraftOptions()
         res.extension = ".dxf"
@@ -273,24 +273,24 @@ Public Class KonfigFormDFT
         Return res
     End Function
 
-    Private Function DefaultSaveAsPictureOutput() As DEinSE.SaveAsPictureDraft
-        Dim res As New DEinSE.SaveAsPictureDraft()
+    Private Function DefaultSaveAsPictureOutput() As DEinSE.SaveAsPicture2D
+        Dim res As New DEinSE.SaveAsPicture2D()
         res.AutoGenerate = DefaultAutoGernerate()
         res.DraftOptions = DefaultDraftOptions()
         res.extension = ".jpg"
-        res.format = DEinSE.FormatEnum.JPG
+        res.format = DEinSE.FormatEnum.SE
         res.dpi = 150
         res.Target = DefaultTarget()
         res.Active = True
         Return res
     End Function
 
-    Private Function DefaultPrinterOutput() As DEinSE.PrinterOutput
-        Dim res As New DEinSE.PrinterOutput()
+    Private Function DefaultPrinterOutput() As DEinSE.PrintToFile2D
+        Dim res As New DEinSE.PrintToFile2D()
         res.AutoGenerate = DefaultAutoGernerate()
         res.DraftOptions = DefaultDraftOptions()
         res.extension = ".ps"
-        res.format = DEinSE.FormatEnum.PostScript
+        res.format = DEinSE.FormatEnum.SE
         res.printername = ""
         res.Target = DefaultTarget()
         res.Active = True

@@ -99,7 +99,7 @@ Partial Class OutPrintout
         '
         'Format
         '
-        Me.Format.Format = DEinSE.FormatEnum.Jpg
+        Me.Format.Format = DEinSE.FormatEnum.SE
         Me.Format.Location = New System.Drawing.Point(6, 100)
         Me.Format.Name = "Format"
         Me.Format.Size = New System.Drawing.Size(140, 21)

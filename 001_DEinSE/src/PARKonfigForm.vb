@@ -8,7 +8,7 @@ Imports SolidEdgeFramework
 
 ''' <summary>
 ''' Edits the output entries of a single document type, chosen by SEDocType, in the shared
-''' DEinSEGlobalConfig.
+''' Config.
 ''' </summary>
 Public Class PARKonfigForm
 
@@ -21,23 +21,23 @@ Public Class PARKonfigForm
 
     End Class
     ''' <summary>
-    ''' Holds one ExportOutput for a list item. Setting Data replaces the reference, and
+    ''' Holds one SaveAsFile3D for a list item. Setting Data replaces the reference, and
     ''' UpdateListItem must then be called to refresh the shown name.
     ''' </summary>
     Private Class ExportOutputListItem
         Inherits OutputListItem
 
-        Dim _data As ExportOutput
-        Public Property Data() As ExportOutput
+        Dim _data As SaveAsFile3D
+        Public Property Data() As SaveAsFile3D
             Get
                 Return _data
             End Get
-            Set(ByVal Value As ExportOutput)
+            Set(ByVal Value As SaveAsFile3D)
                 _data = Value
             End Set
         End Property
 
-        Public Sub New(o As ExportOutput)
+        Public Sub New(o As SaveAsFile3D)
             _data = o
         End Sub
 
@@ -51,17 +51,17 @@ Public Class PARKonfigForm
     Private Class SaveAsPictureOutputListItem
         Inherits OutputListItem
 
-        Dim _data As SaveAsPicturePart
-        Public Property Data() As SaveAsPicturePart
+        Dim _data As SaveAsPicture3D
+        Public Property Data() As SaveAsPicture3D
             Get
                 Return _data
             End Get
-            Set(ByVal Value As SaveAsPicturePart)
+            Set(ByVal Value As SaveAsPicture3D)
                 _data = Value
             End Set
         End Property
 
-        Public Sub New(o As SaveAsPicturePart)
+        Public Sub New(o As SaveAsPicture3D)
             _data = o
         End Sub
 
@@ -75,17 +75,17 @@ Public Class PARKonfigForm
     Private Class PrinterOutputListItem
         Inherits OutputListItem
 
-        Dim _data As PrinterOutput
-        Public Property Data() As PrinterOutput
+        Dim _data As PrintToFile3D
+        Public Property Data() As PrintToFile3D
             Get
                 Return _data
             End Get
-            Set(ByVal Value As PrinterOutput)
+            Set(ByVal Value As PrintToFile3D)
                 _data = Value
             End Set
         End Property
 
-        Public Sub New(o As PrinterOutput)
+        Public Sub New(o As PrintToFile3D)
             _data = o
         End Sub
 
@@ -104,14 +104,14 @@ Public Class PARKonfigForm
     ''' value.
     ''' </summary>
     Public Property SEDocType() As DocumentTypeConstants
-    Private _config As DEinSEGlobalConfig
+    Private _config As Config
 
     ''' <summary>
     ''' Reading Data has side effects: it writes the current list back into the shared config object
     ''' and returns that same object, so the instance given to the setter is changed in place. A
     ''' missing per-type section is created on the first read.
     ''' </summary>
-    Public Property Data() As DEinSEGlobalConfig
+    Public Property Data() As Config
         Get
             'Format anpassen, Globale Config erzeugen
             Dim exportOutput As ArrayList = New ArrayList
@@ -142,26 +142,26 @@ Public Class PARKonfigForm
                 Case DocumentTypeConstants.igPartDocument, DocumentTypeConstants.igSyncPartDocument
                     cfg = _config.Part
                     If cfg Is Nothing Then
-                        cfg = New DEinSEGlobalConfigPart
+                        cfg = New ConfigPart
                         _config.Part = cfg
                     End If
                 Case DocumentTypeConstants.igWeldmentDocument, DocumentTypeConstants.igWeldmentAssemblyDocument
                     cfg = _config.Weldment
                     If cfg Is Nothing Then
-                        cfg = New DEinSEGlobalConfigWeldment
+                        cfg = New ConfigWeldment
                         _config.Weldment = cfg
                     End If
                 Case DocumentTypeConstants.igSheetMetalDocument, DocumentTypeConstants.igSyncSheetMetalDocument
                     cfg = _config.Sheetmetal
                     If cfg Is Nothing Then
-                        cfg = New DEinSEGlobalConfigSheetmetal
+                        cfg = New ConfigSheetmetal
                         _config.Sheetmetal = cfg
                     End If
                 Case DocumentTypeConstants.igAssemblyDocument, DocumentTypeConstants.igSyncAssemblyDocument
                     cfg = _config.Assembly
                     'default config wasn't initialised
                     If cfg Is Nothing Then
-                        cfg = New DEinSEGlobalConfigAssembly
+                        cfg = New ConfigAssembly
                         _config.Assembly = cfg
                     End If
                 Case Else
@@ -169,13 +169,13 @@ Public Class PARKonfigForm
             End Select
             ' ToArray with an element type gives a typed array. An empty list gives a zero-length
             ' array, not Nothing.
-            cfg.Export = exportOutput.ToArray(GetType(ExportOutput))
-            cfg.SaveAsPicture = saveAsPictureOutput.ToArray(GetType(SaveAsPicturePart))
-            cfg.Printer = PrinterOutput.ToArray(GetType(PrinterOutput))
+            cfg.SaveAsFile3D = exportOutput.ToArray(GetType(SaveAsFile3D))
+            cfg.SaveAsPicture3D = saveAsPictureOutput.ToArray(GetType(SaveAsPicture3D))
+            cfg.PrintToFile3D = PrinterOutput.ToArray(GetType(PrintToFile3D))
             Return _config
 
         End Get
-        Set(ByVal Value As DEinSEGlobalConfig)
+        Set(ByVal Value As Config)
             ' Items are appended to the list without clearing it, so assigning a second time lists
             ' every entry again.
             _config = Value
@@ -196,18 +196,18 @@ Public Class PARKonfigForm
                 ' A section, or any of its arrays, may be Nothing when it has never been saved.
                 ' That is treated as having no entries.
                 If Not cfg Is Nothing Then
-                    If Not cfg.Export Is Nothing Then
-                        For Each ao As ExportOutput In cfg.Export
+                    If Not cfg.SaveAsFile3D Is Nothing Then
+                        For Each ao As SaveAsFile3D In cfg.SaveAsFile3D
                             AddListItem(New ExportOutputListItem(ao))
                         Next ao
                     End If
-                    If Not cfg.SaveAsPicture Is Nothing Then
-                        For Each ao As SaveAsPicturePart In cfg.SaveAsPicture
+                    If Not cfg.SaveAsPicture3D Is Nothing Then
+                        For Each ao As SaveAsPicture3D In cfg.SaveAsPicture3D
                             AddListItem(New SaveAsPictureOutputListItem(ao))
                         Next ao
                     End If
-                    If Not cfg.Printer Is Nothing Then
-                        For Each PrnOut As PrinterOutput In cfg.Printer
+                    If Not cfg.PrintToFile3D Is Nothing Then
+                        For Each PrnOut As PrintToFile3D In cfg.PrintToFile3D
                             AddListItem(New PrinterOutputListItem(PrnOut))
                         Next PrnOut
                     End If
@@ -355,28 +355,28 @@ Public Class PARKonfigForm
     ''' Each call returns new objects, so entries never share an AutoGenerate or Target instance and
     ''' editing one entry does not change another.
     ''' </summary>
-    Private Function DefaultAutoGernerate() As PrinterOutputAutoGenerate
+    Private Function DefaultAutoGernerate() As AutoGenerate
         'Standardwerte bei neuem Eintrag
-        return New PrinterOutputAutoGenerate With {.OnClose = False, .OnSave = False}
+        return New AutoGenerate With {.OnClose = False, .OnSave = False}
     End Function
     Private Function DefaultTarget() As Target
         'Standardwerte bei neuem Eintrag
         Return New Target With {.Current = New TargetCurrent()}
     End Function
-    Private Function DefaultExportOutput() As ExportOutput
+    Private Function DefaultExportOutput() As SaveAsFile3D
         'Standardwerte bei neuem Eintrag
-        Return New ExportOutput With  {.AutoGenerate = DefaultAutoGernerate(), .extension = ".igs", .Target = DefaultTarget(), .Active=True}
+        Return New SaveAsFile3D With  {.AutoGenerate = DefaultAutoGernerate(), .extension = ".igs", .Target = DefaultTarget(), .Active=True}
     End Function
     ''' <summary>
     ''' Height and width are set to -1 and dpi to 300 for a new picture entry.
     ''' </summary>
-    Private Function DefaultSaveAsPictureOutput() As SaveAsPicturePart
+    Private Function DefaultSaveAsPictureOutput() As SaveAsPicture3D
         'Standardwerte bei neuem Eintrag
-        Return New SaveAsPicturePart With  {.AutoGenerate = DefaultAutoGernerate(), .extension = ".jpg", .height = -1, .width = -1, .dpi = 300, .Target = DefaultTarget(), .Active=True}
+        Return New SaveAsPicture3D With  {.AutoGenerate = DefaultAutoGernerate(), .extension = ".jpg", .height = -1, .width = -1, .dpi = 300, .Target = DefaultTarget(), .Active=True}
     End Function
-    Private Function DefaultPrinterOutput() As PrinterOutput
+    Private Function DefaultPrinterOutput() As PrintToFile3D
         'Standardwerte bei neuem Eintrag
-        Return New PrinterOutput With  {.AutoGenerate = DefaultAutoGernerate(), .extension = ".ps", .format = FormatEnum.Postscript, .printername = "", .Target = DefaultTarget(), .Active=True}
+        Return New PrintToFile3D With  {.AutoGenerate = DefaultAutoGernerate(), .extension = ".ps", .format = FormatEnum.SE, .printername = "", .Target = DefaultTarget(), .Active=True}
     End Function
 
 

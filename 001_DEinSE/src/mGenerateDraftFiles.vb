@@ -4,16 +4,16 @@ Module mGenerateDraftFiles
     ''' wird als DXF, DWG oder PDF exportiert 
     ''' </summary>
     Friend Sub GenerateDraftFiles(ByVal SEDFTDoc As SolidEdgeDraft.DraftDocument,
-                                  ByVal CT As DEinSEModul.CallTyp)
+                                  ByVal CT As DEinSEModul.CallTyp, ByVal Auswahl As String)
         ' The licence file is expected in the same folder as the executing assembly.
         Dim LicencePath As String = IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly.Location) & "\DEinSELic.xml"
         ' An invalid licence only shows a message. The configuration is still read and the exports
         ' below still run.
-        If Not VerifyLicence(LicencePath) Then
+        If Not Licence.VerifyLicence(LicencePath, SEVersion) Then
             MsgBox("Sie besitzen keine gültige Lizenz für DEinSE.", MsgBoxStyle.Information, LicencePath & " Lizenzproblem")
         End If
 
-        Dim GC As DEinSEGlobalConfig = ReadConfig()
+        Dim GC As Config = ReadConfig()
         ' Without a configuration or a Draft section, nothing is exported, rendered or printed.
         If GC Is Nothing Then
             Exit Sub
@@ -23,11 +23,11 @@ Module mGenerateDraftFiles
         End If
 
 #Region "Dateiexport"
-        If Not GC.Draft.Export Is Nothing Then
-            For Each EO As ExportOutput In GC.Draft.Export
+        If Not GC.Draft.SaveAsFile2D Is Nothing Then
+            For Each EO As SaveAsFile2D In GC.Draft.SaveAsFile2D
                 Dim ThisDraft As Boolean = True
                 ' Entries that DoIt rejects for this document and call type are skipped.
-                If Not DoIt(EO.Active, EO.AutoGenerate.OnSave, EO.AutoGenerate.OnClose, SEDFTDoc, EO.AutoGenerate.FFreleased, EO.AutoGenerate.FFfixed, CT) Then GoTo nächstes_export_objekt
+                If Not DoIt(Verwendet(EO.Usage, EO.Active, Auswahl), EO.AutoGenerate.OnSave, EO.AutoGenerate.OnClose, SEDFTDoc, EO.AutoGenerate.FFreleased, EO.AutoGenerate.FFfixed, CT) Then GoTo nächstes_export_objekt
                 Dim savedraftneu As Boolean = DFTRaus(SEDFTDoc, EO.DraftOptions.OnlyIfUptodate, EO.DraftOptions.Blatt)
                 If savedraftneu Then
                     Dim saved As SolidEdgeDraft.Sheet = SEDFTDoc.ActiveSheet
@@ -55,7 +55,7 @@ Module mGenerateDraftFiles
                     End If
 
                     If ThisDraft Then
-                        Dim target_complete_path As String = Ziel(SEDFTDoc, EO.Target, "", EO.extension)
+                        Dim target_complete_path As String = Ziel(SEDFTDoc, EO.Target, If(EO.DraftOptions.SaveWithBlattName, SEDFTDoc.ActiveSheet.Name, ""), EO.extension)
                         Dim success1 As Boolean = ZielLoeschenUndVerzeichnisAnlegen(target_complete_path)
                         ' If the old target cannot be removed or the directory cannot be created,
                         ' nothing is saved or recorded.
@@ -74,12 +74,12 @@ nächstes_export_objekt:
 #End Region
 
 #Region "Bilddateien"
-        If Not GC.Draft.SaveAsPicture Is Nothing Then
+        If Not GC.Draft.SaveAsPicture2D Is Nothing Then
             ' The active sheet is captured once for all picture entries and restored after the
             ' last one, because each sheet is activated in turn.
             Dim saved As SolidEdgeDraft.Sheet = SEDFTDoc.ActiveSheet
-            For Each SP As SaveAsPictureDraft In GC.Draft.SaveAsPicture
-                If Not DoIt(SP.Active, SP.AutoGenerate.OnSave, SP.AutoGenerate.OnClose, SEDFTDoc, SP.AutoGenerate.FFreleased, SP.AutoGenerate.FFfixed, CT) Then GoTo nächstes_bild_objekt
+            For Each SP As SaveAsPicture2D In GC.Draft.SaveAsPicture2D
+                If Not DoIt(Verwendet(SP.Usage, SP.Active, Auswahl), SP.AutoGenerate.OnSave, SP.AutoGenerate.OnClose, SEDFTDoc, SP.AutoGenerate.FFreleased, SP.AutoGenerate.FFfixed, CT) Then GoTo nächstes_bild_objekt
                 For Blatt As Integer = 1 To SEDFTDoc.Sheets.Count
                     Dim zeichenblatt As SolidEdgeDraft.Sheet = SEDFTDoc.Sheets.Item(Blatt)
                     ' Only working sections are rendered or printed; other section types are
@@ -101,7 +101,7 @@ nächstes_export_objekt:
                         Dim BlattDaten As DEinSEModul.Blatt = DEinSEModul.DasBlatt(SEDFTDoc, SP.DraftOptions.Blatt, SP.format)
                         Dim DraftWindow As DEinSEModul.MySheetWindow = DEinSEModul.PrepareSheetWindow(SEDFTDoc, zeichenblatt, BlattDaten.inchWidth, BlattDaten.inchHeight)
 
-                        Dim target_complete_path As String = Ziel(SEDFTDoc, SP.Target, BlattDaten.Blattname, SP.extension)
+                        Dim target_complete_path As String = Ziel(SEDFTDoc, SP.Target, If(SP.DraftOptions.SaveWithBlattName, BlattDaten.Blattname, ""), SP.extension)
                         Dim success As Boolean = ZielLoeschenUndVerzeichnisAnlegen(target_complete_path)
                         If success Then
                             Dim bitsperpixel As Integer
@@ -130,9 +130,9 @@ nächstes_bild_objekt:
 #End Region
 
 #Region "Plotten"
-        If Not GC.Draft.Printer Is Nothing Then
-            For Each Prt As PrinterOutput In GC.Draft.Printer
-                If Not DoIt(Prt.Active, Prt.AutoGenerate.OnSave, Prt.AutoGenerate.OnClose, SEDFTDoc, Prt.AutoGenerate.FFreleased, Prt.AutoGenerate.FFfixed, CT) Then GoTo nächstes_druck_objekt
+        If Not GC.Draft.PrintToFile2D Is Nothing Then
+            For Each Prt As PrintToFile2D In GC.Draft.PrintToFile2D
+                If Not DoIt(Verwendet(Prt.Usage, Prt.Active, Auswahl), Prt.AutoGenerate.OnSave, Prt.AutoGenerate.OnClose, SEDFTDoc, Prt.AutoGenerate.FFreleased, Prt.AutoGenerate.FFfixed, CT) Then GoTo nächstes_druck_objekt
                 ' The active sheet is captured per printer entry and restored at
                 ' blatt_zuruecksetzen, including the PDFCreator shortcut.
                 Dim saved As SolidEdgeDraft.Sheet = SEDFTDoc.ActiveSheet
@@ -158,7 +158,7 @@ nächstes_bild_objekt:
                             GoTo nächstes_druckblatt
                         End If
                         Dim BlattDaten As DEinSEModul.Blatt = DEinSEModul.DasBlatt(SEDFTDoc, Prt.DraftOptions.Blatt, Prt.format)
-                        Dim target_complete_path As String = Ziel(SEDFTDoc, Prt.Target, BlattDaten.Blattname, Prt.extension)
+                        Dim target_complete_path As String = Ziel(SEDFTDoc, Prt.Target, If(Prt.DraftOptions.SaveWithBlattName, BlattDaten.Blattname, ""), Prt.extension)
                         Dim success As Boolean = ZielLoeschenUndVerzeichnisAnlegen(target_complete_path)
                         If success Then
                             ' Driver names must match exactly. Any other device falls through to

@@ -11,22 +11,22 @@ Module mGenerateFiles
     ''' job's path comes from Ziel and must be cleared, with its folder created, before anything is
     ''' written; if that fails, the job is skipped.
     ''' </summary>
-    Friend Sub GenerateFiles(ByVal SEDoc As SolidEdgeFramework.SolidEdgeDocument, ByVal CT As DEinSEModul.CallTyp)
+    Friend Sub GenerateFiles(ByVal SEDoc As SolidEdgeFramework.SolidEdgeDocument, ByVal CT As DEinSEModul.CallTyp, ByVal Auswahl As String)
         Dim SESMtDoc As SolidEdgePart.SheetMetalDocument
         Dim Ziel As String
-        Dim EX As ExportOutput
-        Dim IMG As SaveAsPicturePart
-        Dim PRT As PrinterOutput
+        Dim EX As SaveAsFile3D
+        Dim IMG As SaveAsPicture3D
+        Dim PRT As PrintToFile3D
 
         Debug.WriteLine("Generate startetd for " & SEDoc.FullName & " by " & CT.ToString)
         'check if there is a license file
-        If VerifyLicence(IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location) & "\DEinSELic.xml") = False Then
+        If Licence.VerifyLicence(IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location) & "\DEinSELic.xml", SEVersion) = False Then
             MsgBox("Sie besitzen keine gültige Lizenz für DEinSE.", MsgBoxStyle.Information, "DEinSE Lizenzproblem")
             Debug.WriteLine("No License")
         End If
 
         ' Without a configuration, the run ends before any output is written.
-        Dim DEC As DEinSEGlobalConfig = DEinSEModul.ReadConfig()
+        Dim DEC As Config = DEinSEModul.ReadConfig()
         If DEC Is Nothing Then Exit Sub
 
         ' get document type config to generate
@@ -56,12 +56,12 @@ Module mGenerateFiles
         Debug.WriteLine("Checking Config")
         If cmdo Is Nothing Then Exit Sub
         Debug.WriteLine("Checking Export")
-        ' cmdo is late-bound, so Export, SaveAsPicture and Printer are only resolved at run time.
-        If cmdo.Export IsNot Nothing Then
+        ' cmdo is late-bound, so SaveAsFile3D, SaveAsPicture3D and PrintToFile3D are only resolved at run time.
+        If cmdo.SaveAsFile3D IsNot Nothing Then
             Debug.WriteLine("Checking ExportOutput")
-            For Each EX In cmdo.Export
+            For Each EX In cmdo.SaveAsFile3D
                 Debug.WriteLine("Checking DoIt Parameters")
-                If DEinSEModul.DoIt(EX.Active, EX.AutoGenerate.OnSave, EX.AutoGenerate.OnClose, SEDoc, EX.AutoGenerate.FFreleased, EX.AutoGenerate.FFfixed, CT) Then
+                If DEinSEModul.DoIt(Verwendet(EX.Usage, EX.Active, Auswahl), EX.AutoGenerate.OnSave, EX.AutoGenerate.OnClose, SEDoc, EX.AutoGenerate.FFreleased, EX.AutoGenerate.FFfixed, CT) Then
                     Debug.WriteLine("Checking Target")
                     Ziel = DEinSEModul.Ziel(SEDoc, EX.Target, "", EX.extension)
                     Debug.WriteLine("Preparing Target")
@@ -69,13 +69,13 @@ Module mGenerateFiles
                         Debug.WriteLine("Doing save to " & Ziel)
                         Try
                             'Export durchführen
-                            If EX.extension.Equals(".dxf") Then
+                            If EX.extension.StartsWith(".dxf") Then
                                 'Sondersaves
                                 If SEDoc.Type = SolidEdgeFramework.DocumentTypeConstants.igSheetMetalDocument Or _
                                   SEDoc.Type = SolidEdgeFramework.DocumentTypeConstants.igSyncSheetMetalDocument Then
                                     'Wenn dxfs verlangt sind
                                     SESMtDoc = SEDoc
-                                    ' For ".dxf", only sheet-metal documents write a file here;
+                                    ' For ".dxf" (the flat pattern), only sheet-metal documents write a file here;
                                     ' other document types write no DXF.
                                     With SESMtDoc.FlatPatternModels
                                         ' A sheet-metal document without a flat pattern produces
@@ -117,9 +117,9 @@ Module mGenerateFiles
         End If
 
         'Abspeichern als Bild -----------------------------------------------------------------------------------------------------------------------------------------------------
-        If cmdo.SaveAsPicture IsNot Nothing Then
-            For Each IMG In cmdo.SaveAsPicture
-                If DEinSEModul.DoIt(IMG.Active, IMG.AutoGenerate.OnSave, IMG.AutoGenerate.OnClose, SEDoc, IMG.AutoGenerate.FFreleased, IMG.AutoGenerate.FFfixed, CT) Then
+        If cmdo.SaveAsPicture3D IsNot Nothing Then
+            For Each IMG In cmdo.SaveAsPicture3D
+                If DEinSEModul.DoIt(Verwendet(IMG.Usage, IMG.Active, Auswahl), IMG.AutoGenerate.OnSave, IMG.AutoGenerate.OnClose, SEDoc, IMG.AutoGenerate.FFreleased, IMG.AutoGenerate.FFfixed, CT) Then
                     Ziel = DEinSEModul.Ziel(SEDoc, IMG.Target, "", IMG.extension)
                     If DEinSEModul.ZielLoeschenUndVerzeichnisAnlegen(Ziel) Then
                         'Ansichtsparameter
@@ -175,9 +175,9 @@ Module mGenerateFiles
             Next
         End If
         'Ausdrucken ---------------------------------------------------------------------------------------------------------------------------------------------------------------------
-        If cmdo.Printer IsNot Nothing Then
-            For Each PRT In cmdo.Printer
-                If DoIt(PRT.Active, PRT.AutoGenerate.OnSave, PRT.AutoGenerate.OnClose, SEDoc, PRT.AutoGenerate.FFreleased, PRT.AutoGenerate.FFfixed, CT) Then
+        If cmdo.PrintToFile3D IsNot Nothing Then
+            For Each PRT In cmdo.PrintToFile3D
+                If DoIt(Verwendet(PRT.Usage, PRT.Active, Auswahl), PRT.AutoGenerate.OnSave, PRT.AutoGenerate.OnClose, SEDoc, PRT.AutoGenerate.FFreleased, PRT.AutoGenerate.FFfixed, CT) Then
                     Ziel = DEinSEModul.Ziel(SEDoc, PRT.Target, "", PRT.extension)
                     If DEinSEModul.ZielLoeschenUndVerzeichnisAnlegen(Ziel) Then
                         'Papierdaten gesetzt durch Comboboxauswahl Orientation / Size

@@ -6,7 +6,7 @@ Imports System.Xml
 ''' Licence data is kept as an XML signature whose Object element, Id ObjectXmlID, carries the
 ''' Licence element. Verify checks that signature against the built-in public key.
 ''' </summary>
-Public Class Licence
+Partial Public Class Licence
     Public Const ProgID = "DEinSE"
 
     Enum EKind
