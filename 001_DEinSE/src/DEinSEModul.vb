@@ -448,9 +448,11 @@ Friend Module DEinSEModul
     End Function
 
     ''' <summary>
-    ''' The printer's paper-size number for A0 to A4 (BlattSize 0 to 4); 0 when it has none.
+    ''' The printer's paper-size number for A0 to A4 (BlattSize 0 to 4); 0 when it has none or is
+    ''' not installed.
     ''' </summary>
     Friend Function FormatKonstante(ByVal Printername As String, ByVal BlattSize As Integer) As Integer
+        If Not System.Drawing.Printing.PrinterSettings.InstalledPrinters.Cast(Of String).Contains(Printername) Then Return 0
         Dim Drucker As New System.Drawing.Printing.PrinterSettings With {.PrinterName = Printername}
         For Each Papier As System.Drawing.Printing.PaperSize In Drucker.PaperSizes
             If Papier.PaperName.StartsWith("A" & BlattSize) Then Return Papier.RawKind

@@ -203,7 +203,7 @@ Namespace SolidEdgeFramework
                 Case ".tif", ".tiff" : format = ImageFormat.Tiff
                 Case ".png" : format = ImageFormat.Png
                 Case ".gif" : format = ImageFormat.Gif
-                Case ".emf" : format = ImageFormat.Emf
+                Case ".emf" : format = ImageFormat.Png ' no encoder writes a metafile: its picture as PNG
                 Case Else : format = ImageFormat.Bmp
             End Select
             Using bmp As New Bitmap(w, h)
@@ -211,7 +211,10 @@ Namespace SolidEdgeFramework
                     g.Clear(Color.White)
                 End Using
                 bmp.SetResolution(dpi, dpi)
-                bmp.Save(fileName, format)
+                ' Through a managed stream, so the file name's backslashes are taken as folders.
+                Using f As FileStream = File.Create(fileName)
+                    bmp.Save(f, format)
+                End Using
             End Using
         End Sub
     End Module

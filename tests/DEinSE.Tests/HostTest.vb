@@ -1,0 +1,142 @@
+Imports SolidEdgeFramework
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Plays the host's part for a test, as the stand-in console does: the add-in is created by its
+''' ProgId and connected; its configuration folder is a new temporary folder, known to the code by
+''' its backslash name.
+''' </summary>
+Public MustInherit Class HostTest
+    Implements IDisposable
+
+    Protected ReadOnly App As New Application
+    Protected ReadOnly AddIn As New AddIn
+    Protected ReadOnly AddInObject As ISolidEdgeAddIn
+    ''' <summary>The folder, as Linux names it.</summary>
+    Protected ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "deinse-" & Guid.NewGuid.ToString("N"))
+
+    Protected Sub New()
+        Directory.CreateDirectory(Folder)
+        DEinSE.DEinSEModul.SetIniOrdner(Win(Folder))
+        DEinSE.DEinSEModul.ConfigFileName = "test.xml"
+        AddInObject = CreateObject("DEinSE")
+        AddInObject.OnConnection(App, SeConnectMode.seConnectAtStartup, AddIn)
+    End Sub
+
+    ''' <summary>A path inside the folder, as the code names it (with backslashes).</summary>
+    Protected Function Win(ParamArray parts As String()) As String
+        Return Path.Combine(parts).Replace("/", "\")
+    End Function
+
+    Protected Function InFolder(ParamArray parts As String()) As String
+        Return Path.Combine({Folder}.Concat(parts).ToArray())
+    End Function
+
+    Protected Function Open(doc As SolidEdgeDocument) As SolidEdgeDocument
+        App.Documents.Add(doc)
+        App.ActiveDocument = doc
+        Return doc
+    End Function
+
+    Protected Sub Press(button As Integer)
+        AddIn.Sink.OnCommand(button)
+    End Sub
+
+    ''' <summary>Raises a document event as the host does; the handlers' last call, ReleaseComObject, throws here.</summary>
+    Protected Sub Raise(e As Action)
+        Try
+            e()
+        Catch ex As ArgumentException
+        End Try
+    End Sub
+
+    Protected Sub WriteConfig(c As DEinSE.Config)
+        Call New DEinSE.ConfigWriter().Write(InFolder("DEinSE.xml"), c)
+    End Sub
+
+    Protected Function ReadBack() As DEinSE.Config
+        Return New DEinSE.ConfigReader().Read(InFolder("DEinSE.xml"))
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        AddInObject.OnDisconnection(SeDisconnectMode.seDisconnectAtShutdown)
+        Directory.Delete(Folder, True)
+    End Sub
+End Class
+
+''' <summary>
+''' Answers the modal boxes and dialogs a test meets, as a user would: a Windows Forms timer looks
+''' for each new open form and hands it to the next answer, which returns True once it has acted.
+''' </summary>
+Public Class Answers
+    Implements IDisposable
+
+    Private ReadOnly Pending As Queue(Of Func(Of Form, Boolean))
+    Private ReadOnly Done As New HashSet(Of Form)
+    Private WithEvents Clock As New Timer With {.Interval = 150}
+    ''' <summary>The captions of the forms answered, in order.</summary>
+    Public ReadOnly Seen As New List(Of String)
+
+    Public Sub New(ParamArray answers As Func(Of Form, Boolean)())
+        Pending = New Queue(Of Func(Of Form, Boolean))(answers)
+        Clock.Start()
+    End Sub
+
+    Private Sub Clock_Tick(sender As Object, e As EventArgs) Handles Clock.Tick
+        For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form).Reverse().ToList()
+            If f.Visible AndAlso Not Done.Contains(f) Then
+                If Pending.Count = 0 Then
+                    ' A box no answer expects is closed, so the test ends and shows it.
+                    Done.Add(f)
+                    Seen.Add("unexpected " & f.Text & ": " & Message(f))
+                    f.Close()
+                ElseIf Pending.Peek()(f) Then
+                    Done.Add(f)
+                    Seen.Add(f.Text & ": " & Message(f))
+                    Pending.Dequeue()
+                Else
+                    Console.Error.WriteLine("not answered: " & f.Text & ": " & Message(f))
+                End If
+                Return
+            End If
+        Next
+    End Sub
+
+    ''' <summary>The text of a message box; "" for other forms.</summary>
+    Public Shared Function Message(f As Form) As String
+        Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return If(text Is Nothing, "", CStr(text.GetValue(f)))
+    End Function
+
+    ''' <summary>True when every answer was used.</summary>
+    Public ReadOnly Property AllUsed As Boolean
+        Get
+            Return Pending.Count = 0
+        End Get
+    End Property
+
+    ''' <summary>Closes a message box (or any form whose caption contains the text) with its default button.</summary>
+    Public Shared Function Box(caption As String) As Func(Of Form, Boolean)
+        Return Function(f As Form)
+                   If Not f.Text.Contains(caption) Then Return False
+                   If f.AcceptButton IsNot Nothing Then f.AcceptButton.PerformClick() Else f.Close()
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>Acts on a form of type T, then closes it with the given result.</summary>
+    Public Shared Function Dialog(Of T As Form)(act As Action(Of T), result As DialogResult) As Func(Of Form, Boolean)
+        Return Function(f As Form)
+                   If Not TypeOf f Is T Then Return False
+                   act(DirectCast(f, T))
+                   f.DialogResult = result
+                   Return True
+               End Function
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Clock.Stop()
+        Clock.Dispose()
+    End Sub
+End Class
