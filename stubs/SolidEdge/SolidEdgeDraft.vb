@@ -103,6 +103,11 @@ Namespace SolidEdgeDraft
             If Sheets.Count > 0 Then ActiveSheet = Sheets.List(0)
             Window = New SheetWindow(Me)
         End Sub
+
+        ''' <summary>Writes the draft to the named file, with the sheet that was active.</summary>
+        Public Overrides Sub SaveAs(NewName As String, Optional ReplaceExisting As Object = Nothing, Optional AsCopy As Object = Nothing)
+            System.IO.File.WriteAllText(NewName, "stand-in draft " & FullName & " sheet " & ActiveSheet.Name & " as " & System.IO.Path.GetExtension(NewName) & Environment.NewLine)
+        End Sub
     End Class
 
 End Namespace

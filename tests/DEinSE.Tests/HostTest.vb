@@ -75,6 +75,7 @@ Public Class Answers
     Private ReadOnly Pending As Queue(Of Func(Of Form, Boolean))
     Private ReadOnly Done As New HashSet(Of Form)
     Private WithEvents Clock As New Timer With {.Interval = 150}
+    Private Since As DateTime = DateTime.Now
     ''' <summary>The captions of the forms answered, in order.</summary>
     Public ReadOnly Seen As New List(Of String)
 
@@ -95,8 +96,12 @@ Public Class Answers
                     Done.Add(f)
                     Seen.Add(f.Text & ": " & Message(f))
                     Pending.Dequeue()
-                Else
-                    Console.Error.WriteLine("not answered: " & f.Text & ": " & Message(f))
+                    Since = DateTime.Now
+                ElseIf DateTime.Now > Since.AddSeconds(20) Then
+                    ' No answer fits: closed after a while, so the test ends and shows it.
+                    Done.Add(f)
+                    Seen.Add("unanswered " & f.Text & ": " & Message(f))
+                    f.Close()
                 End If
                 Return
             End If
@@ -133,6 +138,11 @@ Public Class Answers
                    f.DialogResult = result
                    Return True
                End Function
+    End Function
+
+    ''' <summary>Types the text into an input box's visible text box and closes it with the result.</summary>
+    Public Shared Function Input(text As String, result As DialogResult) As Func(Of Form, Boolean)
+        Return Dialog(Of DEinSE.InputBox)(Sub(f) f.Controls.OfType(Of TextBox).First(Function(t) t.Visible).Text = text, result)
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
