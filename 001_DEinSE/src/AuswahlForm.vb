@@ -123,7 +123,9 @@ Friend Class AuswahlForm
     Private Sub SelectionNameBox_SelectedIndexChanged(sender As Object, e As EventArgs) Handles SelectionNameBox.SelectedIndexChanged
         ' Order matters here. The list box still shows the ticks of the previously shown name, so
         ' they are saved under lastSelectedName before GUIFromConfig replaces them. When
-        ' lastSelectedName is Nothing, nothing is saved.
+        ' lastSelectedName is Nothing, nothing is saved. Removing the selected name may raise this
+        ' with no selection (Mono's ComboBox does); that shows no name, so nothing is saved or loaded.
+        If Me.SelectionNameBox.SelectedItem Is Nothing Then Exit Sub
         ConfigFromGUI(lastSelectedName)
         GUIFromConfig(Me.SelectionNameBox.SelectedItem.ToString)
     End Sub

@@ -387,6 +387,7 @@ Partial Public Class DEinSEAddin
                 Dim oSubKey As Microsoft.Win32.RegistryKey
                 oSubKey = regkey.CreateSubKey("Summary\")
                 oSubKey.SetValue("409", "Mit diesem AddIn werden Dateien in beliebigen Formaten (pdf, tif, dxf ...) erzeugt.")
+                oSubKey.Close()
                 regkey.Close()
             End If
         Catch ex As Exception

@@ -76,6 +76,8 @@ Public Class Answers
     Private ReadOnly Done As New HashSet(Of Form)
     Private WithEvents Clock As New Timer With {.Interval = 150}
     Private Since As DateTime = DateTime.Now
+    ''' <summary>What an answer threw; Dispose throws it again in the test.</summary>
+    Private Failure As Exception
     ''' <summary>The captions of the forms answered, in order.</summary>
     Public ReadOnly Seen As New List(Of String)
 
@@ -85,6 +87,15 @@ Public Class Answers
     End Sub
 
     Private Sub Clock_Tick(sender As Object, e As EventArgs) Handles Clock.Tick
+        Try
+            Answer()
+        Catch ex As Exception
+            Failure = ex
+            Pending.Clear()
+        End Try
+    End Sub
+
+    Private Sub Answer()
         For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form).Reverse().ToList()
             If f.Visible AndAlso Not Done.Contains(f) Then
                 If Pending.Count = 0 Then
@@ -148,5 +159,6 @@ Public Class Answers
     Public Sub Dispose() Implements IDisposable.Dispose
         Clock.Stop()
         Clock.Dispose()
+        If Failure IsNot Nothing Then Throw New Exception("An answer failed", Failure)
     End Sub
 End Class
