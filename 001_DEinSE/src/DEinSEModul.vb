@@ -276,12 +276,12 @@ Friend Module DEinSEModul
 
     ''' <summary>
     ''' Whether the selection Auswahl makes an output: its usage entry for that name, or its Active
-    ''' flag when it has none.
+    ''' flag when it has none. An inactive output (a print output without a printer) is never made.
     ''' </summary>
     Friend Function Verwendet(ByVal Usage() As UsageValue, ByVal Active As Boolean, ByVal Auswahl As String) As Boolean
         If Usage IsNot Nothing Then
             For Each u As UsageValue In Usage
-                If Auswahl.Equals(u.Id) Then Return u.Use
+                If Auswahl.Equals(u.Id) Then Return Active And u.Use
             Next
         End If
         Return Active

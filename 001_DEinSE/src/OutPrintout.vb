@@ -28,7 +28,8 @@ Friend Class OutPrintout
             If Data.Printername = "" Then
 
                 Data.Active = False
-                Data.Usage(0).Use = False
+                ' An output converted from the old format has no usage entries.
+                If Data.Usage IsNot Nothing Then Data.Usage(0).Use = False
 
             End If
 

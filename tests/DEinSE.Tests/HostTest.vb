@@ -59,6 +59,53 @@ Public MustInherit Class HostTest
         Return New DEinSE.ConfigReader().Read(InFolder("DEinSE.xml"))
     End Function
 
+    ''' <summary>
+    ''' A T whose properties all hold values (strings Name &amp; n, True, 70 + n, the enum's fourth
+    ''' member, arrays of two); with values False only its objects and arrays, their values left default.
+    ''' </summary>
+    Protected Shared Function Filled(Of T)(Optional values As Boolean = True) As T
+        Return DirectCast(Filled(GetType(T), values), T)
+    End Function
+
+    Protected Shared Function Filled(type As Type, Optional values As Boolean = True) As Object
+        Return Fill(type, "", values, 1)
+    End Function
+
+    Private Shared Function Fill(type As Type, name As String, values As Boolean, n As Integer) As Object
+        If type Is GetType(String) Then Return If(values, name & n, Nothing)
+        If Not values AndAlso type.IsValueType Then Return Nothing
+        If type.IsEnum Then Return [Enum].GetValues(type).GetValue(3)
+        If type Is GetType(Boolean) Then Return True
+        If type Is GetType(Integer) Then Return 70 + n
+        If type.IsArray Then
+            Dim a = Array.CreateInstance(type.GetElementType(), 2)
+            For i = 0 To 1 : a.SetValue(Fill(type.GetElementType(), name, values, n + i), i) : Next
+            Return a
+        End If
+        Dim o = Activator.CreateInstance(type)
+        For Each p In type.GetProperties()
+            Dim v = Fill(p.PropertyType, p.Name, values, n)
+            If v IsNot Nothing Then p.SetValue(o, v)
+        Next
+        Return o
+    End Function
+
+    ''' <summary>Asserts that two configuration objects hold the same values, property by property.</summary>
+    Protected Shared Sub AssertSameValues(expected As Object, actual As Object, Optional where As String = "")
+        If expected Is Nothing OrElse actual Is Nothing OrElse TypeOf expected Is String OrElse expected.GetType().IsValueType Then
+            Assert.True(Equals(expected, actual), String.Format("{0}: expected {1}, got {2}", where, If(expected, "Nothing"), If(actual, "Nothing")))
+        ElseIf TypeOf expected Is Array Then
+            Dim e = DirectCast(expected, Array), a = DirectCast(actual, Array)
+            Assert.True(e.Length = a.Length, String.Format("{0}: {1} elements, got {2}", where, e.Length, a.Length))
+            For i = 0 To e.Length - 1 : AssertSameValues(e.GetValue(i), a.GetValue(i), where & "(" & i & ")") : Next
+        Else
+            ' By name, so that sections of other types with the same members compare too.
+            For Each p In expected.GetType().GetProperties()
+                AssertSameValues(p.GetValue(expected), actual.GetType().GetProperty(p.Name).GetValue(actual), where & "." & p.Name)
+            Next
+        End If
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         AddInObject.OnDisconnection(SeDisconnectMode.seDisconnectAtShutdown)
         Directory.Delete(Folder, True)
