@@ -140,7 +140,7 @@ Module Host
     Sub Raise(e As Action)
         Try
             e()
-        Catch ex As ArgumentException
+        Catch ex As ArgumentException When ex.StackTrace.Contains("ReleaseComObject")
         End Try
     End Sub
 End Module

@@ -91,6 +91,7 @@ Public Class ConfigTests
     <Fact>
     Public Sub TheFolderIsAskedOnceAndRemembered()
         DEinSEModul.SetIniOrdner("")
+        DEinSEModul.ConfigFileName = "test.xml"
         WriteConfig(New Config With {.Part = New ConfigPart With {.SaveAsFile3D = {New SaveAsFile3D With {.Ident = "step"}}}})
         Using a As New Answers(ChooseFolder(Folder))
             Assert.Equal("step", DEinSEModul.ReadConfig().Part.SaveAsFile3D(0).Ident)

@@ -19,7 +19,10 @@ Public MustInherit Class HostTest
     Protected Sub New()
         Directory.CreateDirectory(Folder)
         DEinSE.DEinSEModul.SetIniOrdner(Win(Folder))
-        DEinSE.DEinSEModul.ConfigFileName = "test.xml"
+        ' The file of that folder, as the add-in keeps it once read: Mono's registry may hand an
+        ' earlier test's folder to a later read.
+        DEinSE.DEinSEModul.ConfigFileName = Win(Folder, "DEinSE.xml")
+        Watchdog.Start()
         AddInObject = CreateObject("DEinSE")
         AddInObject.OnConnection(App, SeConnectMode.seConnectAtStartup, AddIn)
     End Sub
@@ -47,7 +50,7 @@ Public MustInherit Class HostTest
     Protected Sub Raise(e As Action)
         Try
             e()
-        Catch ex As ArgumentException
+        Catch ex As ArgumentException When ex.StackTrace.Contains("ReleaseComObject")
         End Try
     End Sub
 
@@ -106,9 +109,27 @@ Public MustInherit Class HostTest
         End If
     End Sub
 
+    ''' <summary>Closes a box that stays open a minute, which no answer took: the test then fails instead of hanging.</summary>
+    Private WithEvents Watchdog As New Timer With {.Interval = 1000}
+    Private ReadOnly OpenSince As New Dictionary(Of Form, DateTime)
+    Private Stuck As String
+
+    Private Sub Watchdog_Tick(sender As Object, e As EventArgs) Handles Watchdog.Tick
+        For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form).ToList()
+            If Not f.Visible Then Continue For
+            If Not OpenSince.ContainsKey(f) Then OpenSince(f) = DateTime.Now
+            If DateTime.Now > OpenSince(f).AddMinutes(1) Then
+                Stuck = f.Text & ": " & Answers.Message(f)
+                f.Close()
+            End If
+        Next
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
+        Watchdog.Dispose()
         AddInObject.OnDisconnection(SeDisconnectMode.seDisconnectAtShutdown)
         Directory.Delete(Folder, True)
+        Assert.True(Stuck Is Nothing, "left open: " & Stuck)
     End Sub
 End Class
 
@@ -130,6 +151,8 @@ Public Class Answers
 
     Public Sub New(ParamArray answers As Func(Of Form, Boolean)())
         Pending = New Queue(Of Func(Of Form, Boolean))(answers)
+        ' Forms left open before (by an earlier test) are no part of this.
+        Done.UnionWith(System.Windows.Forms.Application.OpenForms.Cast(Of Form))
         Clock.Start()
     End Sub
 
