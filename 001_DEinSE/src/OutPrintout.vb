@@ -10,8 +10,7 @@ Friend Class OutPrintout
 
     Property Data() As PrintToFile3D
         Get
-            ' With no printer chosen, the result is forced inactive and Usage needs at least one
-            ' entry.
+            ' With no printer chosen, the result is forced inactive and its first use is cleared.
             Data = New PrintToFile3D
             Data.Ident = Ident.Text
             Data.AutoGenerate = AutogenerateControl1.Data
@@ -29,7 +28,7 @@ Friend Class OutPrintout
 
                 Data.Active = False
                 ' An output converted from the old format has no usage entries.
-                If Data.Usage IsNot Nothing Then Data.Usage(0).Use = False
+                If Data.Usage IsNot Nothing AndAlso Data.Usage.Length > 0 Then Data.Usage(0).Use = False
 
             End If
 
