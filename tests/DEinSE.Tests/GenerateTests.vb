@@ -93,6 +93,31 @@ Public Class GenerateTests
     End Sub
 
     <Fact>
+    Public Sub ADraftPrintGoesThroughThePrintersDriverRoutine()
+        Dim printers = "SYSTEM\CurrentControlSet\Control\Print\Printers\"
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey(printers & "Writer").SetValue("Printer Driver", "Acrobat PDFWriter")
+        Try
+            Using writer = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Adobe\Acrobat PDFWriter")
+                WriteConfig(New Config With {.Draft = New ConfigDraft With {.PrintToFile2D = {
+                    Output(Of PrintToFile2D)(".pdf", Sub(p)
+                                                         p.Printername = "Writer"
+                                                         p.Format = FormatEnum.A2
+                                                         p.DraftOptions = New DraftOptions With {.Blatt = ""}
+                                                     End Sub)}}})
+                Open(New SolidEdgeDraft.DraftDocument(Win(Folder, "draft1.dft"), "Blatt1"))
+                Erzeugen()
+                ' The driver writes the file named in its settings; A2 landscape is 1683 by 1190 points.
+                Assert.Equal(Win(Folder, "out", "draft1.pdf"), writer.GetValue("PDFFileName"))
+                Assert.Equal({"1683", "1190"}, {writer.GetValue("cpwidewhole"), writer.GetValue("cpheightwhole")})
+                Assert.False(File.Exists(InFolder("out", "draft1.pdf")))
+            End Using
+        Finally
+            Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(printers & "Writer")
+            Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\Adobe")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ErzeugenWithTwoSelectionNamesMakesOnlyThePickedNamesOutputs()
         Dim uses = Function(d As Boolean, n As Boolean) New UsageValue() {New UsageValue With {.Id = "Default", .Use = d}, New UsageValue With {.Id = "Neu", .Use = n}}
         WriteConfig(New Config With {.Part = New ConfigPart With {
