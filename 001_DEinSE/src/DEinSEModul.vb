@@ -39,7 +39,7 @@ Friend Module DEinSEModul
         Dim IniOrdner As String
         ' CreateSubKey opens the key or creates it when absent, so reading does not fail on a
         ' fresh profile. A missing value reads as an empty string.
-        key = Registry.CurrentUser.CreateSubKey("Software\BraleVo\DEinSE\")
+        key = Registry.CurrentUser.CreateSubKey("Software\BraleVo\DEinSE")
         IniOrdner = CStr(key.GetValue("IniOrdner", ""))
         key.Close()
         Return IniOrdner
@@ -47,7 +47,7 @@ Friend Module DEinSEModul
 
     Friend Sub SetIniOrdner(ByVal IniOrdner As String)
         Dim key As RegistryKey
-        key = Registry.CurrentUser.CreateSubKey("Software\BraleVo\DEinSE\")
+        key = Registry.CurrentUser.CreateSubKey("Software\BraleVo\DEinSE")
         key.SetValue("IniOrdner", IniOrdner)
         key.Close()
     End Sub

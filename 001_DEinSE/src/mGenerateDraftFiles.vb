@@ -101,7 +101,7 @@ nächstes_export_objekt:
                         Dim BlattDaten As DEinSEModul.Blatt = DEinSEModul.DasBlatt(SEDFTDoc, SP.DraftOptions.Blatt, SP.format)
                         Dim DraftWindow As DEinSEModul.MySheetWindow = DEinSEModul.PrepareSheetWindow(SEDFTDoc, zeichenblatt, BlattDaten.inchWidth, BlattDaten.inchHeight)
 
-                        Dim target_complete_path As String = Ziel(SEDFTDoc, SP.Target, If(SP.DraftOptions.SaveWithBlattName, BlattDaten.Blattname, ""), SP.extension)
+                        Dim target_complete_path As String = Ziel(SEDFTDoc, SP.Target, BlattDaten.Blattname, SP.extension)
                         Dim success As Boolean = ZielLoeschenUndVerzeichnisAnlegen(target_complete_path)
                         If success Then
                             Dim bitsperpixel As Integer
@@ -158,7 +158,7 @@ nächstes_bild_objekt:
                             GoTo nächstes_druckblatt
                         End If
                         Dim BlattDaten As DEinSEModul.Blatt = DEinSEModul.DasBlatt(SEDFTDoc, Prt.DraftOptions.Blatt, Prt.format)
-                        Dim target_complete_path As String = Ziel(SEDFTDoc, Prt.Target, If(Prt.DraftOptions.SaveWithBlattName, BlattDaten.Blattname, ""), Prt.extension)
+                        Dim target_complete_path As String = Ziel(SEDFTDoc, Prt.Target, BlattDaten.Blattname, Prt.extension)
                         Dim success As Boolean = ZielLoeschenUndVerzeichnisAnlegen(target_complete_path)
                         If success Then
                             ' Driver names must match exactly. Any other device falls through to

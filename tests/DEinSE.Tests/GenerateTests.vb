@@ -88,8 +88,9 @@ Public Class GenerateTests
         Using img As New Drawing.Bitmap(InFolder("out", "draft1_Blatt2.bmp"))
             Assert.Equal(New Drawing.Size(413, 585), img.Size)
         End Using
-        Assert.True(File.Exists(InFolder("out", "draft1.tif")))
-        Assert.False(File.Exists(InFolder("out", "draft1_Blatt1.tif")))
+        ' Pictures of every sheet carry each sheet's name, ticked or not.
+        Assert.True(File.Exists(InFolder("out", "draft1_Blatt1.tif")))
+        Assert.True(File.Exists(InFolder("out", "draft1_Blatt2.tif")))
     End Sub
 
     <Fact>
@@ -107,9 +108,9 @@ Public Class GenerateTests
                 Open(New SolidEdgeDraft.DraftDocument(Win(Folder, "draft1.dft"), "Blatt1"))
                 Erzeugen()
                 ' The driver writes the file named in its settings; A2 landscape is 1683 by 1190 points.
-                Assert.Equal(Win(Folder, "out", "draft1.pdf"), writer.GetValue("PDFFileName"))
+                Assert.Equal(Win(Folder, "out", "draft1_Blatt1.pdf"), writer.GetValue("PDFFileName"))
                 Assert.Equal({"1683", "1190"}, {writer.GetValue("cpwidewhole"), writer.GetValue("cpheightwhole")})
-                Assert.False(File.Exists(InFolder("out", "draft1.pdf")))
+                Assert.False(File.Exists(InFolder("out", "draft1_Blatt1.pdf")))
             End Using
         Finally
             Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(printers & "Writer")
