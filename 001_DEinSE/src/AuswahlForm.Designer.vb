@@ -84,7 +84,7 @@ Partial Class AuswahlForm
         '
         'SelectionNameBox
         '
-        Me.SelectionNameBox.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+        Me.SelectionNameBox.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.SelectionNameBox.FormattingEnabled = True
         Me.SelectionNameBox.Location = New System.Drawing.Point(108, 24)
@@ -105,7 +105,7 @@ Partial Class AuswahlForm
         '
         'BtnPlus
         '
-        Me.BtnPlus.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.BtnPlus.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.BtnPlus.Location = New System.Drawing.Point(301, 22)
         Me.BtnPlus.Name = "BtnPlus"
         Me.BtnPlus.Size = New System.Drawing.Size(28, 23)
@@ -114,7 +114,7 @@ Partial Class AuswahlForm
         '
         'BtnMinus
         '
-        Me.BtnMinus.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.BtnMinus.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.BtnMinus.Location = New System.Drawing.Point(335, 22)
         Me.BtnMinus.Name = "BtnMinus"
         Me.BtnMinus.Size = New System.Drawing.Size(28, 23)

@@ -71,13 +71,13 @@ Friend Class AuswahlForm
         FillSelectionNameBoxFromConfig()
         ' Runs once per name, from last to first. Each pass loads the name into the list box and
         ' writes it straight back, so every shown output gets a usage entry for every name. Until
-        ' then an output with no entry for a name falls back to its own Active flag. Because index
-        ' 0 is handled last, the list box and lastSelectedName end up holding the first name in
-        ' the box.
+        ' then an output with no entry for a name falls back to its own Active flag. Afterwards the
+        ' name shown in the name box is loaded again, so the list box and lastSelectedName hold it.
         For i As Integer = SelectionNameBox.Items.Count - 1 To 0 Step -1
             GUIFromConfig(CStr(SelectionNameBox.Items(i)))
             ConfigFromGUI(CStr(SelectionNameBox.Items(i)))
         Next
+        GUIFromConfig(CStr(SelectionNameBox.SelectedItem))
     End Sub
 
     Public Sub UpdateUserSettings()

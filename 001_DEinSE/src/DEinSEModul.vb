@@ -238,7 +238,9 @@ Friend Module DEinSEModul
         Try
             ' Any failure while opening the key or reading the value falls back to "100", the same
             ' as an absent value.
-            Design = Key.CreateSubKey("Software").CreateSubKey(Company).CreateSubKey(AppName).GetValue("Design", "100").ToString()
+            Using Software As RegistryKey = Key.CreateSubKey("Software"), Firma As RegistryKey = Software.CreateSubKey(Company), Anwendung As RegistryKey = Firma.CreateSubKey(AppName)
+                Design = Anwendung.GetValue("Design", "100").ToString()
+            End Using
         Catch e As Exception
             Design = "100"
         End Try
@@ -253,7 +255,7 @@ Friend Module DEinSEModul
             System.Windows.Forms.Application.DoEvents()
             System.Threading.Thread.Sleep(100)
         End While
-        Return WaitForFile
+        Return File.Exists(OutputFileName)
     End Function
 
     Public Sub Msg(ByVal msg As String)

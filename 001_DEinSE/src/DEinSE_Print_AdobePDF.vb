@@ -17,12 +17,9 @@ Module DEinSE_Print_AdobePDF
         ' uses DEinSE, DraftDocument.PrintOut, Acrobat 5 or higher
 
         'Bei diesem Druckertreiber in die Dateiendung .ps ausgeben und danach in .pdf konvertieren
-        If IO.Path.GetExtension(OutputFileName).ToLower = ".pdf" Then
-
-            ' Only for a .pdf target, a .ps left from an earlier run is removed first, so the wait
-            ' below sees only the file this print produces.
-            If IO.File.Exists(IO.Path.ChangeExtension(OutputFileName, ".ps")) Then IO.File.Delete(IO.Path.ChangeExtension(OutputFileName, ".ps"))
-        End If
+        ' A .ps left from an earlier run is removed first, so the wait below sees only the file
+        ' this print produces.
+        If IO.File.Exists(IO.Path.ChangeExtension(OutputFileName, ".ps")) Then IO.File.Delete(IO.Path.ChangeExtension(OutputFileName, ".ps"))
 
         ' The driver always writes a .ps beside the target. For a target that is not .pdf, that
         ' .ps is the only output.
@@ -35,6 +32,7 @@ Module DEinSE_Print_AdobePDF
             ' If no handler is registered, the .ps stays and no PDF is made.
             If AcrobatKey Is Nothing Then Exit Sub
             Dim AcrobatComand As String = AcrobatKey.GetValue("")
+            AcrobatKey.Close()
 
             ' The registered command is split on double quotes, so program and argument must both
             ' be quoted. For "prog" "%1", part 1 is prog and part 3 is the .ps path.
@@ -48,13 +46,15 @@ Module DEinSE_Print_AdobePDF
                 Exit Sub
             End Try
 
-            ' Conversion is awaited for up to one minute before the .ps and .log are deleted.
-            Call WaitForFile(OutputFileName, New TimeSpan(0, 1, 0))
+            ' Conversion is awaited for up to one minute. The .ps is deleted only once the PDF
+            ' exists, so a failed or slow conversion keeps it.
+            Dim Konvertiert As Boolean = WaitForFile(OutputFileName, New TimeSpan(0, 1, 0))
 
             If Prozess.CloseMainWindow = False Then
             End If
+            Prozess.Dispose()
 
-            IO.File.Delete(IO.Path.ChangeExtension(OutputFileName, ".ps"))
+            If Konvertiert Then IO.File.Delete(IO.Path.ChangeExtension(OutputFileName, ".ps"))
 
             IO.File.Delete(IO.Path.ChangeExtension(OutputFileName, ".log"))
         End If

@@ -45,21 +45,24 @@ Module DEinSE_Print_HSM35
         RegKeyHSMCNV.SetValue("Output File", IO.Path.GetFileName(OutputFileName))
         RegKeyHSMCNV.SetValue("Output Application", "")
 
-        ' Print-to-file is off here; the output location comes from the Output Directory and
-        ' Output File values set above.
-        SEDftDoc.PrintOut(Printername, 1, Orientation, FormatKonstante(Printername, PaperSize), 1.0, False, "", 2, , Black)
-        ' The settings are only written back after this wait of up to one minute, so the job still
-        ' uses the values set above.
-        Call WaitForFile(OutputFileName, New TimeSpan(0, 1, 0))
-
-        RegKeyHSMCNV.SetValue("Output Mode", Pvar0)
-        RegKeyHSMCNV.SetValue("Disable Dialog", Pvar1)
-        RegKeyHSMCNV.SetValue("PDF Output", Pvar2)
-        RegKeyHSMCNV.SetValue("Use Source Name", Pvar3)
-        RegKeyHSMCNV.SetValue("AutoGenerate", Pvar4)
-        RegKeyHSMCNV.SetValue("Output Directory", Pvar5)
-        RegKeyHSMCNV.SetValue("Output File", Pvar6)
-        RegKeyHSMCNV.SetValue("Output Application", Pvar7)
+        Try
+            ' Print-to-file is off here; the output location comes from the Output Directory and
+            ' Output File values set above.
+            SEDftDoc.PrintOut(Printername, 1, Orientation, FormatKonstante(Printername, PaperSize), 1.0, False, "", 2, , Black)
+            ' The settings are only written back after this wait of up to one minute, so the job
+            ' still uses the values set above. They are written back even when printing fails.
+            Call WaitForFile(OutputFileName, New TimeSpan(0, 1, 0))
+        Finally
+            RegKeyHSMCNV.SetValue("Output Mode", Pvar0)
+            RegKeyHSMCNV.SetValue("Disable Dialog", Pvar1)
+            RegKeyHSMCNV.SetValue("PDF Output", Pvar2)
+            RegKeyHSMCNV.SetValue("Use Source Name", Pvar3)
+            RegKeyHSMCNV.SetValue("AutoGenerate", Pvar4)
+            RegKeyHSMCNV.SetValue("Output Directory", Pvar5)
+            RegKeyHSMCNV.SetValue("Output File", Pvar6)
+            RegKeyHSMCNV.SetValue("Output Application", Pvar7)
+            RegKeyHSMCNV.Close()
+        End Try
 
     End Sub
 

@@ -67,18 +67,22 @@ Module DEinSE_Print_pdfCreator
 
             pdfCreatorKey.SetValue("AutosaveStartStandardProgram", "0")
 
-            SEDoc.PrintOut(Printername, 1, Orientation, FormatKonstante(Printername, PaperSize), 1.0, , , 2, , Black)
+            Try
+                SEDoc.PrintOut(Printername, 1, Orientation, FormatKonstante(Printername, PaperSize), 1.0, , , 2, , Black)
 
-            ' The settings stay in place until the file appears or one minute passes, so they are
-            ' still set while the driver writes the file.
-            WaitForFile(OutputFileName, New TimeSpan(0, 1, 0))
-
-            pdfCreatorKey.SetValue("UseAutosave", udfQuality)
-            pdfCreatorKey.SetValue("UseAutosaveDirectory", udfDirOrFilename)
-            pdfCreatorKey.SetValue("AutosaveDirectory", udfDirectory)
-            pdfCreatorKey.SetValue("AutosaveFilename", udfFilename)
-            pdfCreatorKey.SetValue("AutosaveFormat", udfFormat)
-            pdfCreatorKey.SetValue("AutosaveStartStandardProgram", udfStartStandardProgram)
+                ' The settings stay in place until the file appears or one minute passes, so they
+                ' are still set while the driver writes the file. They are written back even when
+                ' printing fails.
+                WaitForFile(OutputFileName, New TimeSpan(0, 1, 0))
+            Finally
+                pdfCreatorKey.SetValue("UseAutosave", udfQuality)
+                pdfCreatorKey.SetValue("UseAutosaveDirectory", udfDirOrFilename)
+                pdfCreatorKey.SetValue("AutosaveDirectory", udfDirectory)
+                pdfCreatorKey.SetValue("AutosaveFilename", udfFilename)
+                pdfCreatorKey.SetValue("AutosaveFormat", udfFormat)
+                pdfCreatorKey.SetValue("AutosaveStartStandardProgram", udfStartStandardProgram)
+                pdfCreatorKey.Close()
+            End Try
 
         End If
 

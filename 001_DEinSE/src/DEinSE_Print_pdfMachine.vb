@@ -38,15 +38,18 @@ Module DEinSE_Print_pdfMachine
       ' Unlike PDFCreator, the file name here keeps its extension, e.g. "A1.pdf".
       pdfMachineKey.SetValue("DefaultSaveFilename", IO.Path.GetFileName(OutputFileName))
 
-      SEDftDoc.PrintOut(Printername, 1, Orientation, FormatKonstante(Printername, PaperSize), 1.0, , , 2, , Black)
+      Try
+        SEDftDoc.PrintOut(Printername, 1, Orientation, FormatKonstante(Printername, PaperSize), 1.0, , , 2, , Black)
 
-      WaitForFile(OutputFileName, New TimeSpan(0, 1, 0))
-
-      pdfMachineKey.SetValue("NextAction", NextAction)
-      pdfMachineKey.SetValue("showPrintStatusWin", showPrintStatusWin)
-      pdfMachineKey.SetValue("SaveFilenameAction", SaveFilenameAction)
-      pdfMachineKey.SetValue("DefaultSaveDir", DefaultSaveDir)
-      pdfMachineKey.SetValue("DefaultSaveFilename", DefaultSaveFilename)
+        WaitForFile(OutputFileName, New TimeSpan(0, 1, 0))
+      Finally
+        pdfMachineKey.SetValue("NextAction", NextAction)
+        pdfMachineKey.SetValue("showPrintStatusWin", showPrintStatusWin)
+        pdfMachineKey.SetValue("SaveFilenameAction", SaveFilenameAction)
+        pdfMachineKey.SetValue("DefaultSaveDir", DefaultSaveDir)
+        pdfMachineKey.SetValue("DefaultSaveFilename", DefaultSaveFilename)
+        pdfMachineKey.Close()
+      End Try
 
     End If
 

@@ -43,6 +43,7 @@ Module DEinSE_Print_pdfWriter
             pdfWriterKey.SetValue("bDocInfo", "0")
 
             pdfWriterKey.SetValue("PDFFileName", OutputFileName)
+            pdfWriterKey.Close()
 
             SEDftDoc.PrintOut(Printername, 1, Orientation, FormatKonstante(Printername, PaperSize), 1.0, , , 2, , Black)
 

@@ -24,12 +24,13 @@ Friend Class DFTOutSave
         End Get
         Set(ByVal Value As Global.DEinSE.SaveAsFile2D)
             If Value Is Nothing Then Exit Property
-            TbIdent.Text = Value.Ident
             AutogenerateControl1.Data = Value.AutoGenerate
             DraftOptionsControl1.Data = Value.DraftOptions
             TargetControl1.Data = Value.Target
             FileControl1.SelectedFileName = Value.ConfigurationFile
             CbExtension.Text = Value.Extension
+            ' After the extension, whose change handler proposes a name of its own.
+            TbIdent.Text = Value.Ident
             _active = Value.Active
             _usage = Value.Usage
             Black.Checked = Value.Black
@@ -145,12 +146,13 @@ Friend Class DFTOutSave
         ' 219\FileTypes\SolidEdge.DraftDocument\FileFormats\.DXF\ConfigFile".
         Dim sub1 As String = "Software\" & s & "\Solid Edge\Version " & SEVersion & "\FileTypes\SolidEdge.DraftDocument\FileFormats\" & CbExtension.Text.ToUpper & "\ConfigFile"
         ' Opened read-only. A missing key gives an empty string.
-        Dim appKey As RegistryKey = Registry.CurrentUser.OpenSubKey(sub1, False)
-        If appKey Is Nothing Then
-            Return ""
-        Else
-            Return CStr(appKey.GetValue(""))
-        End If
+        Using appKey As RegistryKey = Registry.CurrentUser.OpenSubKey(sub1, False)
+            If appKey Is Nothing Then
+                Return ""
+            Else
+                Return CStr(appKey.GetValue(""))
+            End If
+        End Using
     End Function
 
 
@@ -170,7 +172,8 @@ Friend Class DFTOutSave
         Format.Title = trans.late(33, "Format:")
 
 
-        If (CbExtension.SelectedItem.Equals(".igs") Or CbExtension.SelectedItem.Equals(".dwg")) Or CbExtension.SelectedItem.ToString.StartsWith(".dxf") Then
+        ' Text, not SelectedItem: with no extension chosen the dialog still loads.
+        If (CbExtension.Text.Equals(".igs") Or CbExtension.Text.Equals(".dwg")) Or CbExtension.Text.StartsWith(".dxf") Then
             DraftOptionsControl1.BlattEnabled = True
             DraftOptionsControl1.LblBlattname.Text = trans.late(69, "Nur ausgeben, wenn das folgende Blatt existiert:")
         Else

@@ -18,16 +18,16 @@ Friend Class DFTOutSaveAsPicture
         End Get
         Set(ByVal value As SaveAsPicture2D)
             If value Is Nothing Then Exit Property
-            TbIdent.Text = value.Ident
             AutogenerateControl1.Data = value.AutoGenerate
             DraftOptionsControl1.Data = value.DraftOptions
             TargetControl1.Data = value.Target
             ' The value must lie within 50 to 10000, the range of the DPI box.
             DPI.Value = value.DPI
             Format.Format = value.Format
-            ' Set before Black, so the reset in the extension handler cannot overwrite the loaded
-            ' Black value.
+            ' Set before Black and the Ident, so the extension handler's reset and proposed name
+            ' cannot overwrite the loaded values.
             Extension.Text = value.Extension
+            TbIdent.Text = value.Ident
             Black.Checked = value.Black
             _active = value.Active
             _usage = value.Usage

@@ -769,7 +769,9 @@ Friend Class KonfigForm
                 ' CreateSubKey opens each level or creates it when missing, so the first save also
                 ' works for a user without the key. The value lives under HKEY_CURRENT_USER, so
                 ' each Windows user keeps their own design.
-                .CreateSubKey("Software").CreateSubKey("BraleVo").CreateSubKey("DEinSE").SetValue("Design", Design)
+                Using Software = .CreateSubKey("Software"), Firma = Software.CreateSubKey("BraleVo"), Anwendung = Firma.CreateSubKey("DEinSE")
+                    Anwendung.SetValue("Design", Design)
+                End Using
             End With
         End If
     End Sub

@@ -37,7 +37,6 @@ Friend Class OutPrintout
             ' Nothing leaves every control as it was.
             If value Is Nothing Then Exit Property
 
-            Ident.Text = value.Ident
             '**************************
             AutogenerateControl1.Data = value.AutoGenerate
             TargetControl1.Data = value.Target
@@ -58,8 +57,9 @@ Friend Class OutPrintout
             Next
             Format.Format = value.Format
             ' Setting Text to a listed extension can select it and run
-            ' CbExtension_SelectedIndexChanged, which may replace the Ident set above.
+            ' CbExtension_SelectedIndexChanged, which proposes a name; the Ident is set after it.
             CbExtension.Text = value.Extension
+            Ident.Text = value.Ident
             CBBlack.Checked = value.Black
 
             _active = value.Active

@@ -18,11 +18,12 @@ Partial Class OutSave
             If IsNothing(value) Then
                 'Optionaler Parameter
             Else
-                TbIdent.Text = value.Ident
                 AutogenerateControl1.Data = value.AutoGenerate
                 TargetControl1.Data = value.Target
                 FileControl1.SelectedFileName = value.ConfigurationFile
                 CbExtension.Text = value.Extension
+                ' After the extension, whose change handler proposes a name of its own.
+                TbIdent.Text = value.Ident
                 _active = value.Active
                 _usage = value.Usage
             End If
@@ -83,7 +84,8 @@ Partial Class OutSave
             TbIdent.Text = CbExtension.Text & " " & trans.late(11, "Datei speichern unter")
         End If
         'Konfigurationsdatei bestimmung
-        If CbExtension.SelectedItem.Equals(".igs") Or CbExtension.SelectedItem.Equals(".dwg") Or (CbExtension.SelectedItem.ToString.Equals(".dxf")) Then
+        ' The flat pattern's entry carries a suffix after ".dxf".
+        If CbExtension.SelectedItem.Equals(".igs") Or CbExtension.SelectedItem.Equals(".dwg") Or (CbExtension.SelectedItem.ToString.StartsWith(".dxf")) Then
             FileControl1.Enabled = True
             ' A config file is only proposed when none is set, so a file the user chose or loaded
             ' is not overwritten.
@@ -125,14 +127,14 @@ Partial Class OutSave
         End If
         ' Example with SEVersion 220, a part document and ".igs": "Software\<vendor>\Solid
         ' Edge\Version 220\FileTypes\SolidEdge.PartDocument\FileFormats\.IGS\ConfigFile". The
-        ' extension is upper-cased and keeps its dot.
-        reg = "Software\" & reg & "\Solid Edge\Version " & SEVersion & "\FileTypes\" & RegEntry & "\FileFormats\" & CbExtension.Text.ToUpper() & "\ConfigFile"
-        Dim key As Microsoft.Win32.RegistryKey
-        key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(reg, False)
-        If key Is Nothing Then Return ""
-        ' The key is opened read-only and its default value is read. A missing value gives ""
-        ' through CStr.
-        Return CStr(key.GetValue(""))
+        ' extension is upper-cased and keeps its dot; a suffix after a space is dropped.
+        reg = "Software\" & reg & "\Solid Edge\Version " & SEVersion & "\FileTypes\" & RegEntry & "\FileFormats\" & CbExtension.Text.Split(" "c)(0).ToUpper() & "\ConfigFile"
+        Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(reg, False)
+            If key Is Nothing Then Return ""
+            ' The key is opened read-only and its default value is read. A missing value gives ""
+            ' through CStr.
+            Return CStr(key.GetValue(""))
+        End Using
     End Function
 
     Private Sub OutSave_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

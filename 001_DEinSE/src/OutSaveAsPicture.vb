@@ -18,7 +18,6 @@ Friend Class OutSaveAsPicture
         End Get
         Set(ByVal value As SaveAsPicture3D)
             If value Is Nothing Then Exit Property
-            TbIdent.Text = value.Ident
             AutogenerateControl1.Data = value.AutoGenerate
             TargetControl1.Data = value.Target
             ' The value must lie within 50 to 10000, the range of the DPI box.
@@ -26,9 +25,10 @@ Friend Class OutSaveAsPicture
             ' -1 stands for the size of the window; the boxes allow -1 to 100000.
             PicWidth.Value = value.Width
             PicHeight.Value = value.Height
-            ' Set before Black, so the reset in the extension handler cannot overwrite the loaded
-            ' Black value.
+            ' Set before Black and the Ident, so the extension handler's reset and proposed name
+            ' cannot overwrite the loaded values.
             Extension.Text = value.Extension
+            TbIdent.Text = value.Ident
             Black.Checked = value.Black
             _active = value.Active
             _usage = value.Usage

@@ -235,6 +235,7 @@ Public Class PARKonfigForm
         Else
             'Abbruch
         End If
+        outSave.Dispose()
 
     End Sub
 
@@ -248,6 +249,7 @@ Public Class PARKonfigForm
         Else
             'Abbruch
         End If
+        outSaveAsPicture.Dispose()
 
     End Sub
 
@@ -261,6 +263,7 @@ Public Class PARKonfigForm
         Else
             'Abbruch
         End If
+        outPrintout.Dispose()
 
     End Sub
 
@@ -286,6 +289,7 @@ Public Class PARKonfigForm
                 Else
                     'Abbruch
                 End If
+                outSave.Dispose()
 
             ElseIf d.GetType() Is GetType(SaveAsPictureOutputListItem) Then
 
@@ -299,6 +303,7 @@ Public Class PARKonfigForm
                 Else
                     'Abbruch
                 End If
+                outSaveAsPicture.Dispose()
 
             ElseIf d.GetType() Is GetType(PrinterOutputListItem) Then
 
@@ -312,6 +317,7 @@ Public Class PARKonfigForm
                 Else
                     'Abbruch
                 End If
+                outPrintout.Dispose()
 
             Else
 

@@ -106,11 +106,12 @@ Module mGenerateFiles
                                     SEDoc.SaveAs(Ziel, , False)
                                 End If
                             End If
+                            ' An export that throws is logged and not recorded.
+                            Debug.WriteLine("write additional documents properties")
+                            DEinSEModul.zusDokuEintragen(Ziel, SEDoc, CT)
                         Catch exc As Exception
+                            DEinSEModul.Err("Export failed " & Ziel & ": " & exc.Message)
                         End Try
-                        ' This runs whether or not the export above succeeded.
-                        Debug.WriteLine("write additional documents properties")
-                        DEinSEModul.zusDokuEintragen(Ziel, SEDoc, CT)
                     End If
                 End If
             Next

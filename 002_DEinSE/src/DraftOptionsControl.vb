@@ -43,7 +43,7 @@ Public Class DraftOptionsControl
                 If TbBlatt.Text.Length = 0 Then
                     CbSaveWithBlattName.Enabled = False
                 Else
-                    CbSaveWithBlattName.Enabled = True
+                    CbSaveWithBlattName.Enabled = _EnableSaveWithBlattname
                 End If
             Else
                 TbBlatt.Text = ""

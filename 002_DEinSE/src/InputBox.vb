@@ -19,42 +19,43 @@ Public Class InputBox
     ''' <returns>The user-entered value as string; if the box was cancelled: null</returns>
     ''' <remarks></remarks>
     Public Overloads Shared Function EingabeText(trans As TranslationClass, ByVal Prompt As String, ByVal MayCancel As Boolean, Optional ByVal Title As String = Nothing, Optional ByVal DefaultValue As String = "") As String
-        Dim form As New InputBox
+        Using form As New InputBox
 
-        form.OK.Text = trans.late(193, "Ok")
-        form.Cancel.Text = trans.late(192, "Abbrechen")
+            form.OK.Text = trans.late(193, "Ok")
+            form.Cancel.Text = trans.late(192, "Abbrechen")
 
-        form.EingabeTextBox.Visible = True
-        form.AuswahlListeBox.Visible = False
-        form.TextBox2.Visible = False
-        form.ActionButton.Visible = False
+            form.EingabeTextBox.Visible = True
+            form.AuswahlListeBox.Visible = False
+            form.TextBox2.Visible = False
+            form.ActionButton.Visible = False
 
-        form.Label1.Text = Prompt
-        form.EingabeTextBox.Text = DefaultValue
+            form.Label1.Text = Prompt
+            form.EingabeTextBox.Text = DefaultValue
 
-        ' Without a visible Cancel button the close box is hidden too, and OnClosing then refuses
-        ' every close except OK.
-        form.Cancel.Visible = MayCancel
-        form.ControlBox = MayCancel
+            ' Without a visible Cancel button the close box is hidden too, and OnClosing then refuses
+            ' every close except OK.
+            form.Cancel.Visible = MayCancel
+            form.ControlBox = MayCancel
 
-        If Title Is Nothing Then
-            form.Text = Application.ProductName
-        Else
-            form.Text = Title
-        End If
+            If Title Is Nothing Then
+                form.Text = Application.ProductName
+            Else
+                form.Text = Title
+            End If
 
-        Dim gibfrei As DialogResult
+            Dim gibfrei As DialogResult
 
-        gibfrei = form.ShowDialog()
+            gibfrei = form.ShowDialog()
 
-        ' Escape and the close box also give Cancel. Any other result falls through to Nothing.
-        Select Case gibfrei
-            Case DialogResult.Cancel
-                Return Nothing
-            Case DialogResult.OK
-                Return form.EingabeTextBox.Text
-        End Select
+            ' Escape and the close box also give Cancel. Any other result falls through to Nothing.
+            Select Case gibfrei
+                Case DialogResult.Cancel
+                    Return Nothing
+                Case DialogResult.OK
+                    Return form.EingabeTextBox.Text
+            End Select
 
+        End Using
         Return Nothing
     End Function
 
@@ -64,59 +65,60 @@ Public Class InputBox
         Optional ByVal Title As String = Nothing, _
         Optional ByVal DefaultValue As String = Nothing _
      ) As String
-        Dim form As New InputBox
+        Using form As New InputBox
 
-        With form
-            .OK.Text = trans.late(193, "Ok")
-            .Cancel.Text = trans.late(192, "Abbrechen")
+            With form
+                .OK.Text = trans.late(193, "Ok")
+                .Cancel.Text = trans.late(192, "Abbrechen")
 
-            .EingabeTextBox.Visible = False
-            .TextBox2.Visible = False
-            .ActionButton.Visible = False
+                .EingabeTextBox.Visible = False
+                .TextBox2.Visible = False
+                .ActionButton.Visible = False
 
-            .AuswahlListeBox.DropDownStyle = Style
-            .AuswahlListeBox.Visible = True
+                .AuswahlListeBox.DropDownStyle = Style
+                .AuswahlListeBox.Visible = True
 
-            .Label1.Text = Prompt
-            ' The list is bound as the data source, so its strings are the items and the caller's
-            ' list must not be Nothing.
-            .AuswahlListeBox.DataSource = SelectionList
+                .Label1.Text = Prompt
+                ' The list is bound as the data source, so its strings are the items and the caller's
+                ' list must not be Nothing.
+                .AuswahlListeBox.DataSource = SelectionList
 
-            If DefaultValue Is Nothing Then
-                If SelectionList.Count >= 1 Then
-                    .AuswahlListeBox.SelectedItem = SelectionList(0)
-                End If
-            Else
-                .AuswahlListeBox.SelectedItem = DefaultValue
-            End If
-
-            .Cancel.Visible = MayCancel
-            .controlbox = MayCancel
-
-            If Title Is Nothing Then
-                .Text = Application.ProductName
-            Else
-                .text = Title
-            End If
-
-            Dim gibfrei As DialogResult
-
-            gibfrei = .ShowDialog()
-
-            Select Case gibfrei
-                Case DialogResult.Cancel
-                    Return Nothing
-                Case DialogResult.OK
-                    ' In an editable style the typed text may match no item. SelectedItem is then
-                    ' Nothing and the typed text is returned.
-                    If Not (.AuswahlListeBox.SelectedItem Is Nothing) Then
-                        Return .AuswahlListeBox.SelectedItem.ToString
-                    Else
-                        Return .AuswahlListeBox.Text
+                If DefaultValue Is Nothing Then
+                    If SelectionList.Count >= 1 Then
+                        .AuswahlListeBox.SelectedItem = SelectionList(0)
                     End If
-            End Select
+                Else
+                    .AuswahlListeBox.SelectedItem = DefaultValue
+                End If
 
-        End With
+                .Cancel.Visible = MayCancel
+                .controlbox = MayCancel
+
+                If Title Is Nothing Then
+                    .Text = Application.ProductName
+                Else
+                    .text = Title
+                End If
+
+                Dim gibfrei As DialogResult
+
+                gibfrei = .ShowDialog()
+
+                Select Case gibfrei
+                    Case DialogResult.Cancel
+                        Return Nothing
+                    Case DialogResult.OK
+                        ' In an editable style the typed text may match no item. SelectedItem is then
+                        ' Nothing and the typed text is returned.
+                        If Not (.AuswahlListeBox.SelectedItem Is Nothing) Then
+                            Return .AuswahlListeBox.SelectedItem.ToString
+                        Else
+                            Return .AuswahlListeBox.Text
+                        End If
+                End Select
+
+            End With
+        End Using
         Return Nothing
     End Function
 
@@ -128,79 +130,30 @@ Public Class InputBox
     Public Overloads Shared Function InputPath(trans As TranslationClass, ByVal Prompt As String, ByVal MayCancel As Boolean, Optional ByVal Title As String = Nothing, _
           Optional ByVal DefaultValue As String = "") As String
 
-        Dim form As New InputBox
+        Using form As New InputBox
 
-        form.OK.Text = trans.late(193, "Ok")
-        form.Cancel.Text = trans.late(192, "Abbrechen")
+            form.OK.Text = trans.late(193, "Ok")
+            form.Cancel.Text = trans.late(192, "Abbrechen")
 
-        form.EingabeTextBox.Visible = False
-        form.AuswahlListeBox.Visible = False
-        form.TextBox2.Visible = True
-        form.ActionButton.Visible = True
+            form.EingabeTextBox.Visible = False
+            form.AuswahlListeBox.Visible = False
+            form.TextBox2.Visible = True
+            form.ActionButton.Visible = True
 
-        form.Label1.Text = Prompt
-        form.TextBox2.Text = DefaultValue
+            form.Label1.Text = Prompt
+            form.TextBox2.Text = DefaultValue
 
-        form.Cancel.Visible = MayCancel
-        form.ControlBox = MayCancel
-
-        If Title Is Nothing Then
-            form.Text = Application.ProductName
-        Else
-            form.Text = Title
-        End If
-        ' Kept apart from the caption so the browse dialogs get the caller's own title. It stays
-        ' Nothing when no title was given.
-        form.Title = Title
-
-        Dim gibfrei As DialogResult
-
-        gibfrei = form.ShowDialog()
-
-        Select Case gibfrei
-            Case DialogResult.Cancel
-                Return Nothing
-            Case DialogResult.OK
-                Return form.TextBox2.Text
-        End Select
-
-        Return Nothing
-    End Function
-
-    ''' <summary>
-    ''' Ask the user for a file name
-    ''' </summary>
-    ''' <returns>The path.</returns>
-    ''' <remarks>Returns Null when the user chooses to Cancel.</remarks>
-    Public Overloads Shared Function InputFileName(trans As TranslationClass, ByVal Prompt As String, ByVal MayCancel As Boolean, Optional ByVal Title As String = Nothing, _
-          Optional ByVal DefaultValue As String = "") As String
-
-        Dim form As New InputBox
-
-        With form
-
-            ' InputPath keeps the default ActionTypePath. Only this mode opens a file dialog.
-            .ActionType = ActionTypeFile
-            .OK.Text = trans.late(193, "Ok")
-            .Cancel.Text = trans.late(192, "Abbrechen")
-
-            .EingabeTextBox.Visible = False
-            .AuswahlListeBox.Visible = False
-            .TextBox2.Visible = True
-            .ActionButton.Visible = True
-
-            .Label1.Text = Prompt
-            .TextBox2.Text = DefaultValue
-
-            .Cancel.Visible = MayCancel
-            .ControlBox = MayCancel
+            form.Cancel.Visible = MayCancel
+            form.ControlBox = MayCancel
 
             If Title Is Nothing Then
-                .Text = Application.ProductName
+                form.Text = Application.ProductName
             Else
-                .Text = Title
+                form.Text = Title
             End If
-            .Title = Title
+            ' Kept apart from the caption so the browse dialogs get the caller's own title. It stays
+            ' Nothing when no title was given.
+            form.Title = Title
 
             Dim gibfrei As DialogResult
 
@@ -213,7 +166,58 @@ Public Class InputBox
                     Return form.TextBox2.Text
             End Select
 
-        End With
+        End Using
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Ask the user for a file name
+    ''' </summary>
+    ''' <returns>The path.</returns>
+    ''' <remarks>Returns Null when the user chooses to Cancel.</remarks>
+    Public Overloads Shared Function InputFileName(trans As TranslationClass, ByVal Prompt As String, ByVal MayCancel As Boolean, Optional ByVal Title As String = Nothing, _
+          Optional ByVal DefaultValue As String = "") As String
+
+        Using form As New InputBox
+
+            With form
+
+                ' InputPath keeps the default ActionTypePath. Only this mode opens a file dialog.
+                .ActionType = ActionTypeFile
+                .OK.Text = trans.late(193, "Ok")
+                .Cancel.Text = trans.late(192, "Abbrechen")
+
+                .EingabeTextBox.Visible = False
+                .AuswahlListeBox.Visible = False
+                .TextBox2.Visible = True
+                .ActionButton.Visible = True
+
+                .Label1.Text = Prompt
+                .TextBox2.Text = DefaultValue
+
+                .Cancel.Visible = MayCancel
+                .ControlBox = MayCancel
+
+                If Title Is Nothing Then
+                    .Text = Application.ProductName
+                Else
+                    .Text = Title
+                End If
+                .Title = Title
+
+                Dim gibfrei As DialogResult
+
+                gibfrei = form.ShowDialog()
+
+                Select Case gibfrei
+                    Case DialogResult.Cancel
+                        Return Nothing
+                    Case DialogResult.OK
+                        Return form.TextBox2.Text
+                End Select
+
+            End With
+        End Using
         Return Nothing
     End Function
 
@@ -260,56 +264,58 @@ Public Class InputBox
 
     Private Sub ActionButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButton.Click
         If _ActionType = ActionTypePath Then
-            Dim dialog As New FolderBrowserDialog
-            With dialog
-                .RootFolder = Environment.SpecialFolder.Desktop
-                .Description = Title
-                .ShowNewFolderButton = True
-                ' Browsing starts from whatever the text box currently holds.
-                .SelectedPath = Me.TextBox2.Text
+            Using dialog As New FolderBrowserDialog
+                With dialog
+                    .RootFolder = Environment.SpecialFolder.Desktop
+                    .Description = Title
+                    .ShowNewFolderButton = True
+                    ' Browsing starts from whatever the text box currently holds.
+                    .SelectedPath = Me.TextBox2.Text
 
-                Dim gibfrei As DialogResult
-                gibfrei = dialog.ShowDialog
+                    Dim gibfrei As DialogResult
+                    gibfrei = dialog.ShowDialog
 
-                Select Case gibfrei
-                    Case DialogResult.OK
-                        ' On cancel the text box keeps its previous value.
-                        TextBox2.Text = dialog.SelectedPath
-                    Case Else
-                        Exit Sub
-                End Select
+                    Select Case gibfrei
+                        Case DialogResult.OK
+                            ' On cancel the text box keeps its previous value.
+                            TextBox2.Text = dialog.SelectedPath
+                        Case Else
+                            Exit Sub
+                    End Select
 
-            End With
+                End With
+            End Using
         Else                ' Dialog eines Files aufrufen
-            Dim dialog As New OpenFileDialog
-            With dialog
-                .Reset()
-                ' Only existing files can be picked here. Text typed straight into the box is not
-                ' checked.
-                .CheckFileExists = True
-                ' The current file's folder is reused only when that file exists. Otherwise
-                ' browsing starts on the desktop.
-                If File.Exists(TextBox2.Text) Then .InitialDirectory = Path.GetDirectoryName(TextBox2.Text) Else .InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
-                .Multiselect = False
-                .SupportMultiDottedExtensions = True
+            Using dialog As New OpenFileDialog
+                With dialog
+                    .Reset()
+                    ' Only existing files can be picked here. Text typed straight into the box is not
+                    ' checked.
+                    .CheckFileExists = True
+                    ' The current file's folder is reused only when that file exists. Otherwise
+                    ' browsing starts on the desktop.
+                    If File.Exists(TextBox2.Text) Then .InitialDirectory = Path.GetDirectoryName(TextBox2.Text) Else .InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
+                    .Multiselect = False
+                    .SupportMultiDottedExtensions = True
 
-                ' The filter offers the current extension plus all files. "C:\data\a.txt" gives
-                ' "(*.txt)|*.txt|All|*.*", and an empty box gives "(*)|*|All|*.*".
-                Dim Erweiterung As String = IO.Path.GetExtension(TextBox2.Text)
-                .Filter = "(*" & Erweiterung & ")|*" & Erweiterung
-                .Filter &= "|All|*.*"
+                    ' The filter offers the current extension plus all files. "C:\data\a.txt" gives
+                    ' "(*.txt)|*.txt|All|*.*", and an empty box gives "(*)|*|All|*.*".
+                    Dim Erweiterung As String = IO.Path.GetExtension(TextBox2.Text)
+                    .Filter = "(*" & Erweiterung & ")|*" & Erweiterung
+                    .Filter &= "|All|*.*"
 
-                .Title = Title
+                    .Title = Title
 
-                .FileName = Path.GetFileName(TextBox2.Text)
-                Dim ergebnis As DialogResult = .ShowDialog
-                If ergebnis = Windows.Forms.DialogResult.OK Then
-                    TextBox2.Text = .FileName
-                Else
-                    Exit Sub
-                End If
+                    .FileName = Path.GetFileName(TextBox2.Text)
+                    Dim ergebnis As DialogResult = .ShowDialog
+                    If ergebnis = Windows.Forms.DialogResult.OK Then
+                        TextBox2.Text = .FileName
+                    Else
+                        Exit Sub
+                    End If
 
-            End With
+                End With
+            End Using
 
         End If
 

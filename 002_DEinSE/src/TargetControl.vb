@@ -158,7 +158,9 @@ Public Class TranslationClass
         With Registry.CurrentUser
             Try
                 ' CreateSubKey creates missing keys. Any registry failure falls back to "de".
-                Lang = .CreateSubKey("Software").CreateSubKey(_Company).CreateSubKey(_AppName).GetValue("Language", "de").ToString
+                Using Software = .CreateSubKey("Software"), Firma = Software.CreateSubKey(_Company), Anwendung = Firma.CreateSubKey(_AppName)
+                    Lang = Anwendung.GetValue("Language", "de").ToString
+                End Using
             Catch ex As Exception
                 Lang = "de"
             End Try
@@ -179,39 +181,40 @@ Public Class TranslationClass
             ' If the file is missing, _Language still changes, but the old texts stay loaded and
             ' the registry is not updated.
             If System.IO.File.Exists(s) Then
-                Dim f3 As New IO.StreamReader(s)
-                Dim s2 As String = Nothing
-                _List.Clear()
-                Do
-                    s2 = f3.ReadLine
+                Using f3 As New IO.StreamReader(s)
+                    Dim s2 As String = Nothing
+                    _List.Clear()
+                    Do
+                        s2 = f3.ReadLine
 
-                    ' Blank lines and lines starting with # are skipped. For example, 61,
-                    ' "Dateiname" gives an id of 61 and the text Dateiname.
-                    If s2 <> Nothing AndAlso s2.Length > 0 AndAlso s2.StartsWith("#") = False Then
-                        Dim p As Integer = s2.IndexOf(",")
-                        If p > -1 Then
-                            ' A non-numeric id throws here and aborts the load.
-                            Dim l As Integer = Integer.Parse(s2.Substring(0, p))
-                            p = s2.IndexOf(PilleGans, p + 1)
-                            Dim t As String = s2.TrimEnd.Substring(p + 1)
+                        ' Blank lines and lines starting with # are skipped. For example, 61,
+                        ' "Dateiname" gives an id of 61 and the text Dateiname.
+                        If s2 <> Nothing AndAlso s2.Length > 0 AndAlso s2.StartsWith("#") = False Then
+                            Dim p As Integer = s2.IndexOf(",")
+                            If p > -1 Then
+                                ' A non-numeric id throws here and aborts the load; Using still
+                                ' closes the file.
+                                Dim l As Integer = Integer.Parse(s2.Substring(0, p))
+                                p = s2.IndexOf(PilleGans, p + 1)
+                                Dim t As String = s2.TrimEnd.Substring(p + 1)
 
-                            Try
-                                ' A duplicate id throws and is only logged, so the first entry
-                                ' wins.
-                                _List.Add(l, t.Substring(0, t.Length - 1))
-                            Catch ex As Exception
-                                Debug.WriteLine(Now & ": " & l.ToString & " " & t.Substring(0, t.Length - 1))
-                            End Try
+                                Try
+                                    ' A duplicate id throws and is only logged, so the first entry
+                                    ' wins.
+                                    _List.Add(l, t.Substring(0, t.Length - 1))
+                                Catch ex As Exception
+                                    Debug.WriteLine(Now & ": " & l.ToString & " " & t.Substring(0, t.Length - 1))
+                                End Try
+                            End If
+
                         End If
 
-                    End If
-
-                Loop Until s2 Is Nothing
-                f3.Close()
+                    Loop Until s2 Is Nothing
+                End Using
                 With Registry.CurrentUser
-                    Dim reg = .CreateSubKey("Software").CreateSubKey(_Company).CreateSubKey(_AppName)
-                    reg.SetValue("Language", Value)
-
+                    Using Software = .CreateSubKey("Software"), Firma = Software.CreateSubKey(_Company), reg = Firma.CreateSubKey(_AppName)
+                        reg.SetValue("Language", Value)
+                    End Using
                 End With
 
 

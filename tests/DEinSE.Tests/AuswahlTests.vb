@@ -45,6 +45,23 @@ Public Class AuswahlTests
     End Sub
 
     <Fact>
+    Public Sub DefaultIsShownAndTickedEvenWhenAnotherNameSortsFirst()
+        WriteConfig(New Config With {.Part = New ConfigPart With {.SaveAsFile3D = {Out("a", True, "Alt=True", "Default=False")}}})
+        Open(New SolidEdgeDocument(Win(Folder, "part1.par"), DocumentTypeConstants.igPartDocument))
+        Dim shown As String = Nothing
+        Using a As New Answers(Answers.Dialog(Of AuswahlForm)(
+            Sub(f)
+                shown = f.SelectionNameBox.Text & ": " & Ticks(f)
+                f.Controls.OfType(Of CheckedListBox).First().SetItemChecked(0, True)
+                Click(f, "BtnOK")
+            End Sub, DialogResult.OK))
+            Press(DEinSEModul.Commands.waehlen)
+        End Using
+        Assert.Equal("Default: a=False", shown)
+        Assert.Equal("Alt=True Default=True", Usage(ReadBack().Part.SaveAsFile3D(0)))
+    End Sub
+
+    <Fact>
     Public Sub NamesAreAddedAndRemovedButDefaultStaysAndCancelWritesNothing()
         Dim draft = New SaveAsFile2D With {.Ident = "d", .Extension = ".dxf", .Active = True, .Usage = {New UsageValue With {.Id = "Zwei", .Use = True}}}
         WriteConfig(New Config With {.Part = New ConfigPart With {.SaveAsFile3D = {Out("a", True, "Default=True", "Zwei=False"), Out("b", False, "Zwei=True")}},

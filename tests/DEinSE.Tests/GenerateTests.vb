@@ -98,24 +98,64 @@ Public Class GenerateTests
         Dim printers = "SYSTEM\CurrentControlSet\Control\Print\Printers\"
         Microsoft.Win32.Registry.LocalMachine.CreateSubKey(printers & "Writer").SetValue("Printer Driver", "Acrobat PDFWriter")
         Try
-            Using writer = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Adobe\Acrobat PDFWriter")
-                WriteConfig(New Config With {.Draft = New ConfigDraft With {.PrintToFile2D = {
-                    Output(Of PrintToFile2D)(".pdf", Sub(p)
-                                                         p.Printername = "Writer"
-                                                         p.Format = FormatEnum.A2
-                                                         p.DraftOptions = New DraftOptions With {.Blatt = ""}
-                                                     End Sub)}}})
-                Open(New SolidEdgeDraft.DraftDocument(Win(Folder, "draft1.dft"), "Blatt1"))
-                Erzeugen()
-                ' The driver writes the file named in its settings; A2 landscape is 1683 by 1190 points.
+            Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Adobe\Acrobat PDFWriter").Close()
+            WriteConfig(New Config With {.Draft = New ConfigDraft With {.PrintToFile2D = {
+                Output(Of PrintToFile2D)(".pdf", Sub(p)
+                                                     p.Printername = "Writer"
+                                                     p.Format = FormatEnum.A2
+                                                     p.DraftOptions = New DraftOptions With {.Blatt = ""}
+                                                 End Sub)}}})
+            Open(New SolidEdgeDraft.DraftDocument(Win(Folder, "draft1.dft"), "Blatt1"))
+            Erzeugen()
+            ' The driver writes the file named in its settings; A2 landscape is 1683 by 1190 points.
+            Using writer = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Adobe\Acrobat PDFWriter")
                 Assert.Equal(Win(Folder, "out", "draft1_Blatt1.pdf"), writer.GetValue("PDFFileName"))
                 Assert.Equal({"1683", "1190"}, {writer.GetValue("cpwidewhole"), writer.GetValue("cpheightwhole")})
-                Assert.False(File.Exists(InFolder("out", "draft1_Blatt1.pdf")))
             End Using
+            Assert.False(File.Exists(InFolder("out", "draft1_Blatt1.pdf")))
         Finally
             Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(printers & "Writer")
             Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\Adobe")
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' The converter is registered as "program" "arguments"; the .ps is kept until a PDF exists. Here a
+    ''' script converts at once or takes longer than the minute allowed; it stays running a while, as
+    ''' the converter program does (Mono cannot ask an ended process for its window).
+    ''' </summary>
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub AnAdobePrintKeepsItsPostScriptUntilItIsConverted(converted As Boolean)
+        Dim printers = "SYSTEM\CurrentControlSet\Control\Print\Printers\"
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey(printers & "Adobe").SetValue("Printer Driver", "Adobe PDF Converter")
+        File.WriteAllText(InFolder("convert.sh"), If(converted, "cp " & InFolder("out", "draft1_Blatt1.ps") & " " & InFolder("out", "draft1_Blatt1.pdf") & "; sleep 5", "sleep 70") & vbLf)
+        Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("AcroDist\shell\Open\command").SetValue("", """/bin/sh"" """ & InFolder("convert.sh") & " %1""")
+        Try
+            WriteConfig(New Config With {.Draft = New ConfigDraft With {.PrintToFile2D = {
+                Output(Of PrintToFile2D)(".pdf", Sub(p)
+                                                     p.Printername = "Adobe"
+                                                     p.DraftOptions = New DraftOptions With {.Blatt = ""}
+                                                 End Sub)}}})
+            Open(New SolidEdgeDraft.DraftDocument(Win(Folder, "draft1.dft"), "Blatt1"))
+            Erzeugen()
+            Assert.Equal(converted, File.Exists(InFolder("out", "draft1_Blatt1.pdf")))
+            Assert.Equal(Not converted, File.Exists(InFolder("out", "draft1_Blatt1.ps")))
+        Finally
+            Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(printers & "Adobe")
+            Microsoft.Win32.Registry.ClassesRoot.DeleteSubKeyTree("AcroDist")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnExportThatFailsIsNotRecordedAndTheOthersAreMade()
+        WriteConfig(New Config With {.Part = New ConfigPart With {.SaveAsFile3D = {Output(Of SaveAsFile3D)(".stp"), Output(Of SaveAsFile3D)(".igs")}}})
+        ' A folder of the export's name: the host cannot write the file.
+        Directory.CreateDirectory(InFolder("out", "part1.stp"))
+        Dim doc = Part(DocumentTypeConstants.igPartDocument)
+        Erzeugen()
+        Assert.Equal({"DEinSE part1.igs"}, doc.CustomProperties.Keys)
     End Sub
 
     <Fact>

@@ -23,6 +23,7 @@ Public MustInherit Class HostTest
         ' earlier test's folder to a later read.
         DEinSE.DEinSEModul.ConfigFileName = Win(Folder, "DEinSE.xml")
         Watchdog.Start()
+        AddHandler System.Windows.Forms.Application.ThreadException, AddressOf Caught
         AddInObject = CreateObject("DEinSE")
         AddInObject.OnConnection(App, SeConnectMode.seConnectAtStartup, AddIn)
     End Sub
@@ -125,11 +126,20 @@ Public MustInherit Class HostTest
         Next
     End Sub
 
+    ''' <summary>What a form's event threw: Mono hands it to Application.ThreadException and shows the form on.</summary>
+    Private ReadOnly Thrown As New List(Of String)
+
+    Private Sub Caught(sender As Object, e As Threading.ThreadExceptionEventArgs)
+        Thrown.Add(e.Exception.ToString())
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Watchdog.Dispose()
+        RemoveHandler System.Windows.Forms.Application.ThreadException, AddressOf Caught
         AddInObject.OnDisconnection(SeDisconnectMode.seDisconnectAtShutdown)
         Directory.Delete(Folder, True)
         Assert.True(Stuck Is Nothing, "left open: " & Stuck)
+        Assert.Empty(Thrown)
     End Sub
 End Class
 

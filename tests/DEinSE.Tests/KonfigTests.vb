@@ -16,11 +16,11 @@ Public Class KonfigTests
         Return Open(New SolidEdgeDocument(Win(Folder, "doc.par"), type))
     End Function
 
-    ''' <summary>An output for the dialog with every value, the extension and one target kind; without a printer (none is installed here) it is inactive.</summary>
+    ''' <summary>An output for the dialog with every value, the extension, a name of the user's own and one target kind; without a printer (none is installed here) it is inactive.</summary>
     Private Shared Function Output(dialog As Type, extension As String) As Object
         Dim o = Filled(dialog.GetProperty("Data").PropertyType)
         CallByName(o, "Extension", CallType.Let, extension)
-        CallByName(o, "Ident", CallType.Let, "my " & extension)
+        CallByName(o, "Ident", CallType.Let, "my output")
         CallByName(o, "Target", CallType.Let, New Target With {.Current = New TargetCurrent With {.Subdir = "sub"}, .FilenameFrom = "<Titel>"})
         If o.GetType().GetProperty("Printername") IsNot Nothing Then
             CallByName(o, "Printername", CallType.Let, "")
@@ -30,9 +30,9 @@ Public Class KonfigTests
         Return o
     End Function
 
-    ''' <summary>The dialog given the output and shown, as KonfigForm does, with a part or (for DFT dialogs) a draft active.</summary>
-    Private Function Show(dialog As Type, data As Object) As Form
-        Doc(If(dialog.Name.StartsWith("DFT"), DocumentTypeConstants.igDraftDocument, DocumentTypeConstants.igPartDocument))
+    ''' <summary>The dialog given the output and shown, as KonfigForm does, with a document of the type or (for DFT dialogs) a draft active.</summary>
+    Private Function Show(dialog As Type, data As Object, Optional type As DocumentTypeConstants = DocumentTypeConstants.igPartDocument) As Form
+        Doc(If(dialog.Name.StartsWith("DFT"), DocumentTypeConstants.igDraftDocument, type))
         Dim d = DirectCast(Activator.CreateInstance(dialog), Form)
         CallByName(d, "Data", CallType.Let, data)
         d.Show()
@@ -98,6 +98,7 @@ Public Class KonfigTests
     <InlineData(GetType(OutSaveAsPicture), ".bmp")>
     <InlineData(GetType(OutPrintout), ".pdf")>
     <InlineData(GetType(DFTOutSave), ".dxf")>
+    <InlineData(GetType(DFTOutSave), "")>
     <InlineData(GetType(DFTOutSaveAsPicture), ".tif")>
     <InlineData(GetType(DFTOutPrintout), ".pdf")>
     Public Sub ADialogGivesBackTheOutputItWasGiven(dialog As Type, extension As String)
@@ -126,13 +127,15 @@ Public Class KonfigTests
     <InlineData(GetType(DFTOutSave), ".pdf", ".igs", "SolidEdge.DraftDocument")>
     <InlineData(GetType(DFTOutSave), ".pdf", ".dwg", "SolidEdge.DraftDocument")>
     <InlineData(GetType(DFTOutSave), ".pdf", ".dxf", "SolidEdge.DraftDocument")>
-    Public Sub TheConfigurationFileIsProposedFromTheRegistry(dialog As Type, from As String, extension As String, fileType As String)
-        Dim key = "Software\Siemens\Solid Edge\Version 220\FileTypes\" & fileType & "\FileFormats\" & extension.ToUpper() & "\ConfigFile"
+    <InlineData(GetType(OutSave), ".stp", ".dxf Abwicklung", "SolidEdge.SheetMetalDocument", DocumentTypeConstants.igSheetMetalDocument)>
+    Public Sub TheConfigurationFileIsProposedFromTheRegistry(dialog As Type, from As String, extension As String, fileType As String,
+                                                             Optional type As DocumentTypeConstants = DocumentTypeConstants.igPartDocument)
+        Dim key = "Software\Siemens\Solid Edge\Version 220\FileTypes\" & fileType & "\FileFormats\" & extension.Split(" "c)(0).ToUpper() & "\ConfigFile"
         Microsoft.Win32.Registry.CurrentUser.CreateSubKey(key).SetValue("", "C:\Translators\export.ini")
         Try
             Dim o = Output(dialog, from)
             CallByName(o, "ConfigurationFile", CallType.Let, "")
-            Using d = Show(dialog, o)
+            Using d = Show(dialog, o, type)
                 Find(Of ComboBox)(d, "CbExtension").SelectedItem = extension
                 Dim f = Find(Of FileControl)(d, "FileControl1")
                 Assert.True(f.Enabled)
