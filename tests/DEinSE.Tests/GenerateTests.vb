@@ -93,20 +93,29 @@ Public Class GenerateTests
         Assert.True(File.Exists(InFolder("out", "draft1_Blatt2.tif")))
     End Sub
 
-    <Fact>
-    Public Sub ADraftPrintGoesThroughThePrintersDriverRoutine()
-        Dim printers = "SYSTEM\CurrentControlSet\Control\Print\Printers\"
-        Microsoft.Win32.Registry.LocalMachine.CreateSubKey(printers & "Writer").SetValue("Printer Driver", "Acrobat PDFWriter")
+    ''' <summary>Erzeugen for a draft whose A2 .pdf printout goes to a printer with the given driver.</summary>
+    Private Sub PrintDraftThrough(driver As String)
+        Dim printer = "SYSTEM\CurrentControlSet\Control\Print\Printers\Drucker"
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey(printer).SetValue("Printer Driver", driver)
         Try
-            Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Adobe\Acrobat PDFWriter").Close()
             WriteConfig(New Config With {.Draft = New ConfigDraft With {.PrintToFile2D = {
                 Output(Of PrintToFile2D)(".pdf", Sub(p)
-                                                     p.Printername = "Writer"
+                                                     p.Printername = "Drucker"
                                                      p.Format = FormatEnum.A2
                                                      p.DraftOptions = New DraftOptions With {.Blatt = ""}
                                                  End Sub)}}})
             Open(New SolidEdgeDraft.DraftDocument(Win(Folder, "draft1.dft"), "Blatt1"))
             Erzeugen()
+        Finally
+            Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(printer)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ADraftPrintGoesThroughThePrintersDriverRoutine()
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Adobe\Acrobat PDFWriter").Close()
+        Try
+            PrintDraftThrough("Acrobat PDFWriter")
             ' The driver writes the file named in its settings; A2 landscape is 1683 by 1190 points.
             Using writer = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Adobe\Acrobat PDFWriter")
                 Assert.Equal(Win(Folder, "out", "draft1_Blatt1.pdf"), writer.GetValue("PDFFileName"))
@@ -114,7 +123,6 @@ Public Class GenerateTests
             End Using
             Assert.False(File.Exists(InFolder("out", "draft1_Blatt1.pdf")))
         Finally
-            Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(printers & "Writer")
             Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\Adobe")
         End Try
     End Sub
@@ -128,22 +136,13 @@ Public Class GenerateTests
     <InlineData(True)>
     <InlineData(False)>
     Public Sub AnAdobePrintKeepsItsPostScriptUntilItIsConverted(converted As Boolean)
-        Dim printers = "SYSTEM\CurrentControlSet\Control\Print\Printers\"
-        Microsoft.Win32.Registry.LocalMachine.CreateSubKey(printers & "Adobe").SetValue("Printer Driver", "Adobe PDF Converter")
         File.WriteAllText(InFolder("convert.sh"), If(converted, "cp " & InFolder("out", "draft1_Blatt1.ps") & " " & InFolder("out", "draft1_Blatt1.pdf") & "; sleep 5", "sleep 70") & vbLf)
         Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("AcroDist\shell\Open\command").SetValue("", """/bin/sh"" """ & InFolder("convert.sh") & " %1""")
         Try
-            WriteConfig(New Config With {.Draft = New ConfigDraft With {.PrintToFile2D = {
-                Output(Of PrintToFile2D)(".pdf", Sub(p)
-                                                     p.Printername = "Adobe"
-                                                     p.DraftOptions = New DraftOptions With {.Blatt = ""}
-                                                 End Sub)}}})
-            Open(New SolidEdgeDraft.DraftDocument(Win(Folder, "draft1.dft"), "Blatt1"))
-            Erzeugen()
+            PrintDraftThrough("Adobe PDF Converter")
             Assert.Equal(converted, File.Exists(InFolder("out", "draft1_Blatt1.pdf")))
             Assert.Equal(Not converted, File.Exists(InFolder("out", "draft1_Blatt1.ps")))
         Finally
-            Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(printers & "Adobe")
             Microsoft.Win32.Registry.ClassesRoot.DeleteSubKeyTree("AcroDist")
         End Try
     End Sub
