@@ -56,7 +56,7 @@ Class DEinSEAction
                     Dim Generate As New GenerateFiles
                     ' DirectCast throws when the active document is not a SolidEdgeDocument; the
                     ' Catch below shows that message.
-                    Generate.f(DirectCast(DEinSEModul.SEApp.ActiveDocument, SolidEdgeDocument), DEinSEModul.CallTyp.button)
+                    Generate.Run(DirectCast(DEinSEModul.SEApp.ActiveDocument, SolidEdgeDocument), DEinSEModul.CallTyp.button)
                 Case DEinSEModul.Commands.waehlen
                     MarkActiveConfigurationEntries()
                 Case DEinSEModul.Commands.konfigurieren
@@ -82,17 +82,17 @@ Class DEinSEAction
     End Sub
     Private Sub Configure()
 
-        Dim f As Config = DEinSEModul.ReadConfig
+        Dim userConfig As Config = DEinSEModul.ReadConfig
         Dim DialogResult As DialogResult
         Dim Configuration As New KonfigForm With {
-                        .Data = f}
+                        .Data = userConfig}
         DialogResult = Configuration.ShowDialog()
         ' Data is read back even on cancel, but it is written to the config file only on OK.
-        f = Configuration.Data
+        userConfig = Configuration.Data
         If DialogResult <> vbOK Then
         Else
             Dim w As New ConfigWriter
-            w.Write(DEinSEModul.ConfigFileName, f)
+            w.Write(DEinSEModul.ConfigFileName, userConfig)
         End If
 
     End Sub
@@ -207,17 +207,16 @@ Partial Public Class DEinSEAddin
                 Else
                     iDesign = 101
                 End If
-                ' Buttons are chosen by numeric value 0 to 3; a Commands member with any other
-                ' value gets no button.
+                ' A Commands member without a Case here gets no button.
                 For Each Command As Int32 In [Enum].GetValues(GetType(DEinSEModul.Commands))
                     Select Case Command
-                        Case 0
+                        Case DEinSEModul.Commands.erzeugen
                             AddCommand(Command, DEinSEModul.trans.late(18, "&erzeugen"), DEinSEModul.trans.late(19, "Erzeugen"), DEinSEModul.trans.late(20, "Dateien")).Style = 5
-                        Case 1
+                        Case DEinSEModul.Commands.waehlen
                             AddCommand(Command, DEinSEModul.trans.late(21, "\&auswählen"), DEinSEModul.trans.late(22, "Auswählen"), DEinSEModul.trans.late(20, "Dateien")).Style = 5
-                        Case 2
+                        Case DEinSEModul.Commands.konfigurieren
                             AddCommand(Command, DEinSEModul.trans.late(23, "&einstellen"), DEinSEModul.trans.late(24, "Einstellen"), DEinSEModul.trans.late(20, "Dateien")).Style = 5
-                        Case 3
+                        Case DEinSEModul.Commands.about
                             ' Only this button is kept in DEinSEModul.btn.
                             DEinSEModul.btn = AddCommand(Command, DEinSEModul.trans.late(25, "\&über"), DEinSEModul.trans.late(26, "Version"), DEinSEModul.trans.late(27, "Versionsinfo"))
                             DEinSEModul.btn.Style = 5
@@ -261,7 +260,7 @@ Partial Public Class DEinSEAddin
     ''' </summary>
     Private Sub ApplicationEvents_AfterDocumentSave(theDocument As Object)
         If theDocument IsNot Nothing Then
-            If theDocument.Type <> CType(5, DocumentTypeConstants) Then
+            If theDocument.Type <> DocumentTypeConstants.igUnknownDocument Then
                 Dim docPath As String = DirectCast(theDocument, SolidEdgeDocument).FullName
                 If handleDocument Is Nothing Then
                     DEinSEModul.Msg(docPath & " not in List (empty/nothing).")
@@ -286,7 +285,7 @@ Partial Public Class DEinSEAddin
             handleDocument = New List(Of String)
         End If
         If theDocument IsNot Nothing Then
-            If theDocument.Type <> CType(5, DocumentTypeConstants) Then
+            If theDocument.Type <> DocumentTypeConstants.igUnknownDocument Then
                 Dim docPath As String = DirectCast(theDocument, SolidEdgeDocument).FullName
                 If Not handleDocument.Contains(docPath) Then
                     handleDocument.Add(docPath)
@@ -297,7 +296,7 @@ Partial Public Class DEinSEAddin
     End Sub
     Private Sub HandleDocumentSave(theDocument As Object)
         If theDocument IsNot Nothing Then
-            If theDocument.Type <> CType(5, DocumentTypeConstants) Then
+            If theDocument.Type <> DocumentTypeConstants.igUnknownDocument Then
                 Dim docPath As String = DirectCast(theDocument, SolidEdgeDocument).FullName
                 If handleDocument IsNot Nothing AndAlso handleDocument.Contains(docPath) Then
                     Debug.WriteLine("")
@@ -309,7 +308,7 @@ Partial Public Class DEinSEAddin
                     If docPath.IndexOf("\") > -1 Then
                         DEinSEModul.Msg("Calling GenerateFiles for CallTyp.save with " & docPath)
                         Dim Generate As New GenerateFiles
-                        Generate.f(DirectCast(theDocument, SolidEdgeDocument), DEinSEModul.CallTyp.save)
+                        Generate.Run(DirectCast(theDocument, SolidEdgeDocument), DEinSEModul.CallTyp.save)
                     Else
                         DEinSEModul.Msg(docPath & "no Filename / not saved.")
                     End If
@@ -325,13 +324,13 @@ Partial Public Class DEinSEAddin
     ''' </summary>
     Private Sub ApplicationEvents_BeforeDocumentClose(theDocument As Object)
         If theDocument IsNot Nothing Then
-            If theDocument.Type <> CType(5, DocumentTypeConstants) Then
+            If theDocument.Type <> DocumentTypeConstants.igUnknownDocument Then
                 Debug.WriteLine("")
                 Dim docPath As String = DirectCast(theDocument, SolidEdgeDocument).FullName
                 If docPath.IndexOf("\") > -1 AndAlso (IsDirty(theDocument) OrElse IsMainDocument(theDocument)) Then
                     DEinSEModul.Msg("Calling GenerateFiles for CallTyp.close with " & docPath)
                     Dim Generate As New GenerateFiles
-                    Generate.f(DirectCast(theDocument, SolidEdgeDocument), DEinSEModul.CallTyp.close)
+                    Generate.Run(DirectCast(theDocument, SolidEdgeDocument), DEinSEModul.CallTyp.close)
                 ElseIf docPath.IndexOf("\") <= -1 Then
                     DEinSEModul.Msg("Document has no name " & docPath)
                 ElseIf Not IsDirty(theDocument) Then
@@ -357,15 +356,13 @@ Partial Public Class DEinSEAddin
         Return False
     End Function
     Private Function IsDirty(Document As SolidEdgeFramework.SolidEdgeDocument) As Boolean
-        Dim b As Boolean = Document.Dirty
-        Return b
+        Return Document.Dirty
     End Function
     <Runtime.InteropServices.ComRegisterFunction()>
     Public Shared Sub RegisterFunction(ByVal t As Type)
         Try
             ' Runs during COM registration. CreateSubKey opens the key if it already exists.
             Dim regkey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("CLSID\{" & t.GUID.ToString & "}")
-            Dim GuessWhat As String = regkey.ToString
             If regkey IsNot Nothing Then
                 ' Addin enable (1) or disable (0)
                 regkey.SetValue("AutoConnect", 1)

@@ -4,7 +4,7 @@
 ''' close it is Startwert.
 ''' </summary>
 Friend Class GenerateFiles
-    Friend Sub f(ByVal SEDoc As SolidEdgeFramework.SolidEdgeDocument, ByVal CT As DEinSEModul.CallTyp)
+    Friend Sub Run(ByVal SEDoc As SolidEdgeFramework.SolidEdgeDocument, ByVal CT As DEinSEModul.CallTyp)
         Dim Auswahl As String = DEinSEModul.Startwert
         If CT = DEinSEModul.CallTyp.button Then
             ' SelectConfig answers by itself when only one name exists; no answer makes nothing.
