@@ -31,16 +31,16 @@ Module DEinSE_Print_AdobePDF
             Dim AcrobatKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("AcroDist\shell\Open\command", False)
             ' If no handler is registered, the .ps stays and no PDF is made.
             If AcrobatKey Is Nothing Then Exit Sub
-            Dim AcrobatComand As String = AcrobatKey.GetValue("")
+            Dim AcrobatCommand As String = AcrobatKey.GetValue("")
             AcrobatKey.Close()
 
             ' The registered command is split on double quotes, so program and argument must both
             ' be quoted. For "prog" "%1", part 1 is prog and part 3 is the .ps path.
-            Dim Fehler() As String = AcrobatComand.Replace("%1", IO.Path.ChangeExtension(OutputFileName, ".ps")).Split(Chr(34))
+            Dim Befehl() As String = AcrobatCommand.Replace("%1", IO.Path.ChangeExtension(OutputFileName, ".ps")).Split(Chr(34))
 
             Dim Prozess As Process
             Try
-                Prozess = Process.Start(Fehler(1), Fehler(3))
+                Prozess = Process.Start(Befehl(1), Befehl(3))
             Catch err As Exception
                 MsgBox(String.Format("Fehler beim Erzeugen von ""{0}"" . " & err.Message & ".", OutputFileName), MsgBoxStyle.Information, "DEinSE Fehler beim Öffnen")
                 Exit Sub
@@ -50,8 +50,7 @@ Module DEinSE_Print_AdobePDF
             ' exists, so a failed or slow conversion keeps it.
             Dim Konvertiert As Boolean = WaitForFile(OutputFileName, New TimeSpan(0, 1, 0))
 
-            If Prozess.CloseMainWindow = False Then
-            End If
+            Prozess.CloseMainWindow()
             Prozess.Dispose()
 
             If Konvertiert Then IO.File.Delete(IO.Path.ChangeExtension(OutputFileName, ".ps"))

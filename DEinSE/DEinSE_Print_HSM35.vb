@@ -19,14 +19,14 @@ Module DEinSE_Print_HSM35
 
         ' Absent values read as these defaults, and the restore below then writes them back as
         ' real values.
-        Dim Pvar0 As Integer = CType(RegKeyHSMCNV.GetValue("Output Mode", 1), Integer)
-        Dim Pvar1 As Integer = CType(RegKeyHSMCNV.GetValue("Disable Dialog", 1), Integer)
-        Dim Pvar2 As Integer = CType(RegKeyHSMCNV.GetValue("PDF Output", 0), Integer)
-        Dim Pvar3 As Integer = CType(RegKeyHSMCNV.GetValue("Use Source Name", 0), Integer)
-        Dim Pvar4 As Integer = CType(RegKeyHSMCNV.GetValue("AutoGenerate", 0), Integer)
-        Dim Pvar5 As String = CType(RegKeyHSMCNV.GetValue("Output Directory", ""), String)
-        Dim Pvar6 As String = CType(RegKeyHSMCNV.GetValue("Output File", ""), String)
-        Dim Pvar7 As String = CType(RegKeyHSMCNV.GetValue("Output Application", ""), String)
+        Dim OldOutputMode As Integer = CType(RegKeyHSMCNV.GetValue("Output Mode", 1), Integer)
+        Dim OldDisableDialog As Integer = CType(RegKeyHSMCNV.GetValue("Disable Dialog", 1), Integer)
+        Dim OldPdfOutput As Integer = CType(RegKeyHSMCNV.GetValue("PDF Output", 0), Integer)
+        Dim OldUseSourceName As Integer = CType(RegKeyHSMCNV.GetValue("Use Source Name", 0), Integer)
+        Dim OldAutoGenerate As Integer = CType(RegKeyHSMCNV.GetValue("AutoGenerate", 0), Integer)
+        Dim OldOutputDirectory As String = CType(RegKeyHSMCNV.GetValue("Output Directory", ""), String)
+        Dim OldOutputFile As String = CType(RegKeyHSMCNV.GetValue("Output File", ""), String)
+        Dim OldOutputApplication As String = CType(RegKeyHSMCNV.GetValue("Output Application", ""), String)
 
         RegKeyHSMCNV.SetValue("Output Mode", 1)
         RegKeyHSMCNV.SetValue("Disable Dialog", 1)
@@ -53,14 +53,14 @@ Module DEinSE_Print_HSM35
             ' still uses the values set above. They are written back even when printing fails.
             Call WaitForFile(OutputFileName, New TimeSpan(0, 1, 0))
         Finally
-            RegKeyHSMCNV.SetValue("Output Mode", Pvar0)
-            RegKeyHSMCNV.SetValue("Disable Dialog", Pvar1)
-            RegKeyHSMCNV.SetValue("PDF Output", Pvar2)
-            RegKeyHSMCNV.SetValue("Use Source Name", Pvar3)
-            RegKeyHSMCNV.SetValue("AutoGenerate", Pvar4)
-            RegKeyHSMCNV.SetValue("Output Directory", Pvar5)
-            RegKeyHSMCNV.SetValue("Output File", Pvar6)
-            RegKeyHSMCNV.SetValue("Output Application", Pvar7)
+            RegKeyHSMCNV.SetValue("Output Mode", OldOutputMode)
+            RegKeyHSMCNV.SetValue("Disable Dialog", OldDisableDialog)
+            RegKeyHSMCNV.SetValue("PDF Output", OldPdfOutput)
+            RegKeyHSMCNV.SetValue("Use Source Name", OldUseSourceName)
+            RegKeyHSMCNV.SetValue("AutoGenerate", OldAutoGenerate)
+            RegKeyHSMCNV.SetValue("Output Directory", OldOutputDirectory)
+            RegKeyHSMCNV.SetValue("Output File", OldOutputFile)
+            RegKeyHSMCNV.SetValue("Output Application", OldOutputApplication)
             RegKeyHSMCNV.Close()
         End Try
 

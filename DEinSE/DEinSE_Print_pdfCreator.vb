@@ -9,8 +9,8 @@ Module DEinSE_Print_pdfCreator
 
         Dim pdfCreatorKey As Microsoft.Win32.RegistryKey
 
-        Dim udfQuality As String
-        Dim udfDirOrFilename As String
+        Dim udfUseAutosave As String
+        Dim udfUseAutosaveDirectory As String
         Dim udfDirectory As String
         Dim udfFilename As String
         Dim udfFormat As String
@@ -29,8 +29,8 @@ Module DEinSE_Print_pdfCreator
             ' Read the current settings before overwriting them so they can be written back
             ' afterwards. A value that is absent comes back as the default here and is restored as
             ' that default.
-            udfQuality = pdfCreatorKey.GetValue("UseAutosave", "0")
-            udfDirOrFilename = pdfCreatorKey.GetValue("UseAutosaveDirectory", "0")
+            udfUseAutosave = pdfCreatorKey.GetValue("UseAutosave", "0")
+            udfUseAutosaveDirectory = pdfCreatorKey.GetValue("UseAutosaveDirectory", "0")
             udfDirectory = pdfCreatorKey.GetValue("AutosaveDirectory", "")
             udfFilename = pdfCreatorKey.GetValue("AutosaveFilename", "")
             udfFormat = pdfCreatorKey.GetValue("AutosaveFormat", "0")
@@ -75,8 +75,8 @@ Module DEinSE_Print_pdfCreator
                 ' printing fails.
                 WaitForFile(OutputFileName, New TimeSpan(0, 1, 0))
             Finally
-                pdfCreatorKey.SetValue("UseAutosave", udfQuality)
-                pdfCreatorKey.SetValue("UseAutosaveDirectory", udfDirOrFilename)
+                pdfCreatorKey.SetValue("UseAutosave", udfUseAutosave)
+                pdfCreatorKey.SetValue("UseAutosaveDirectory", udfUseAutosaveDirectory)
                 pdfCreatorKey.SetValue("AutosaveDirectory", udfDirectory)
                 pdfCreatorKey.SetValue("AutosaveFilename", udfFilename)
                 pdfCreatorKey.SetValue("AutosaveFormat", udfFormat)
