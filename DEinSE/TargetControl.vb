@@ -92,7 +92,7 @@ Public Class TargetControl
         SEBased.Text = trans.late(51, "Dokument Unterverzeichnis:")
         AskFor.Text = trans.late(55, "Abfragen")
 
-        Dim t2 As New List(Of String) From
+        Dim FileNameTemplates As New List(Of String) From
             {
                 "<" & trans.late(61, "Dateiname") & ">",
                 "<" & trans.late(60, "Artikelnummer") & ">",
@@ -104,10 +104,10 @@ Public Class TargetControl
                 "<DeleteOldRevisions>"
                 }
 
-        FileNameFrom.Templates = t2
+        FileNameFrom.Templates = FileNameTemplates
 
 
-        Dim t3 As New List(Of String) From
+        Dim SubDirectoryTemplates As New List(Of String) From
             {
                 "<" & trans.late(60, "Artikelnummer") & ">",
                 "<" & trans.late(63, "Projektname") & ">",
@@ -115,19 +115,18 @@ Public Class TargetControl
                 "<" & trans.late(65, "Titel") & ">"
                 }
 
-        SESubDirectory.Templates = t3
+        SESubDirectory.Templates = SubDirectoryTemplates
 
-        Dim t4 As New List(Of String) From
+        Dim TargetRootTemplates As New List(Of String) From
             {
                 trans.late(67, "Verzeichnisauswahl")
                 }
         ' The directory-choice entry comes first, followed by the subdirectory templates.
-        t4.AddRange(t3)
+        TargetRootTemplates.AddRange(SubDirectoryTemplates)
 
-        TargetRoot.Templates = t4
+        TargetRoot.Templates = TargetRootTemplates
 
-        Dim t5 As New List(Of String)
-        SourceRoot.Templates = t5
+        SourceRoot.Templates = New List(Of String)
 
     End Sub
 
@@ -144,7 +143,7 @@ Public Class TranslationClass
     ''' </summary>
     ''' <remarks></remarks>
     Private _Path As String
-    Const PilleGans As Char = """"
+    Const Anfuehrungszeichen As Char = """"
     Dim neueZeile As String = Environment.NewLine
     Dim _Language As String = ""
     Private _Company As String
@@ -177,39 +176,39 @@ Public Class TranslationClass
             ' Setting the same language again does not reload the file. A Nothing value throws.
             If Value.Equals(_Language) Then Exit Property
             _Language = Value
-            Dim s As String = _Path & "\" & _Language & ".txt"
+            Dim LanguageFile As String = _Path & "\" & _Language & ".txt"
             ' If the file is missing, _Language still changes, but the old texts stay loaded and
             ' the registry is not updated.
-            If System.IO.File.Exists(s) Then
-                Using f3 As New IO.StreamReader(s)
-                    Dim s2 As String = Nothing
+            If System.IO.File.Exists(LanguageFile) Then
+                Using reader As New IO.StreamReader(LanguageFile)
+                    Dim line As String = Nothing
                     _List.Clear()
                     Do
-                        s2 = f3.ReadLine
+                        line = reader.ReadLine
 
                         ' Blank lines and lines starting with # are skipped. For example, 61,
                         ' "Dateiname" gives an id of 61 and the text Dateiname.
-                        If s2 <> Nothing AndAlso s2.Length > 0 AndAlso s2.StartsWith("#") = False Then
-                            Dim p As Integer = s2.IndexOf(",")
+                        If line <> Nothing AndAlso line.Length > 0 AndAlso line.StartsWith("#") = False Then
+                            Dim p As Integer = line.IndexOf(",")
                             If p > -1 Then
                                 ' A non-numeric id throws here and aborts the load; Using still
                                 ' closes the file.
-                                Dim l As Integer = Integer.Parse(s2.Substring(0, p))
-                                p = s2.IndexOf(PilleGans, p + 1)
-                                Dim t As String = s2.TrimEnd.Substring(p + 1)
+                                Dim id As Integer = Integer.Parse(line.Substring(0, p))
+                                p = line.IndexOf(Anfuehrungszeichen, p + 1)
+                                Dim text As String = line.TrimEnd.Substring(p + 1)
 
                                 Try
                                     ' A duplicate id throws and is only logged, so the first entry
                                     ' wins.
-                                    _List.Add(l, t.Substring(0, t.Length - 1))
+                                    _List.Add(id, text.Substring(0, text.Length - 1))
                                 Catch ex As Exception
-                                    Debug.WriteLine(Now & ": " & l.ToString & " " & t.Substring(0, t.Length - 1))
+                                    Debug.WriteLine(Now & ": " & id.ToString & " " & text.Substring(0, text.Length - 1))
                                 End Try
                             End If
 
                         End If
 
-                    Loop Until s2 Is Nothing
+                    Loop Until line Is Nothing
                 End Using
                 With Registry.CurrentUser
                     Using Software = .CreateSubKey("Software"), Firma = Software.CreateSubKey(_Company), reg = Firma.CreateSubKey(_AppName)
@@ -239,8 +238,8 @@ Public Class TranslationClass
             ' is written only once.
             If _Language.Length > 0 Then
                 _List.Add(id, _default)
-                Dim f As String = _Path & "\" & _Language & ".txt"
-                My.Computer.FileSystem.WriteAllText(f, id & ", " & PilleGans & _default & PilleGans & neueZeile, True)
+                Dim LanguageFile As String = _Path & "\" & _Language & ".txt"
+                My.Computer.FileSystem.WriteAllText(LanguageFile, id & ", " & Anfuehrungszeichen & _default & Anfuehrungszeichen & neueZeile, True)
             End If
 
             Return _default
