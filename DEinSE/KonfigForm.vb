@@ -17,12 +17,12 @@ Friend Class KonfigForm
     Public Property Data() As Config
         Get
             'Listen zum übertragen
-            Dim o3 = New List(Of SaveAsFile3D)
-            Dim o4 = New List(Of SaveAsPicture3D)
-            Dim o5 = New List(Of PrintToFile3D)
-            Dim o6 = New List(Of SaveAsFile2D)
-            Dim o7 = New List(Of SaveAsPicture2D)
-            Dim o8 = New List(Of PrintToFile2D)
+            Dim SaveAsFile3DList = New List(Of SaveAsFile3D)
+            Dim SaveAsPicture3DList = New List(Of SaveAsPicture3D)
+            Dim PrintToFile3DList = New List(Of PrintToFile3D)
+            Dim SaveAsFile2DList = New List(Of SaveAsFile2D)
+            Dim SaveAsPicture2DList = New List(Of SaveAsPicture2D)
+            Dim PrintToFile2DList = New List(Of PrintToFile2D)
 
             'Übertragen
             For Each lvi As ListViewItem In OutputList.Items
@@ -32,23 +32,23 @@ Friend Class KonfigForm
                 Select Case lvi.Tag.GetType()
                     Case GetType(SaveAsFile3DListItem)
                         ' SaveAsFile3D
-                        o3.Add(CType(lvi.Tag, SaveAsFile3DListItem).Data)
+                        SaveAsFile3DList.Add(CType(lvi.Tag, SaveAsFile3DListItem).Data)
                     Case GetType(SaveAsPicture3DListItem)
                         ' SaveAsPicture3D
-                        o4.Add(CType(lvi.Tag, SaveAsPicture3DListItem).Data)
+                        SaveAsPicture3DList.Add(CType(lvi.Tag, SaveAsPicture3DListItem).Data)
                     Case GetType(PrintToFile3DListItem)
                         ' PrintToFile3D
-                        o5.Add(CType(lvi.Tag, PrintToFile3DListItem).Data)
+                        PrintToFile3DList.Add(CType(lvi.Tag, PrintToFile3DListItem).Data)
 
                     Case GetType(SaveAsFile2DListItem)
                         ' SaveAsFile2D
-                        o6.Add(CType(lvi.Tag, SaveAsFile2DListItem).Data)
+                        SaveAsFile2DList.Add(CType(lvi.Tag, SaveAsFile2DListItem).Data)
                     Case GetType(SaveAsPicture2DListItem)
                         ' SaveAsPicture2D
-                        o7.Add(CType(lvi.Tag, SaveAsPicture2DListItem).Data)
+                        SaveAsPicture2DList.Add(CType(lvi.Tag, SaveAsPicture2DListItem).Data)
                     Case GetType(PrintToFile2DListItem)
                         ' PrintToFile2D
-                        o8.Add(CType(lvi.Tag, PrintToFile2DListItem).Data)
+                        PrintToFile2DList.Add(CType(lvi.Tag, PrintToFile2DListItem).Data)
                     Case Else
                         Debug.Assert(False)
 
@@ -62,37 +62,37 @@ Friend Class KonfigForm
             Select Case _SEDocType
                 Case SolidEdgeFramework.DocumentTypeConstants.igDraftDocument
                     If _config.Draft Is Nothing Then _config.Draft = New ConfigDraft
-                    _config.Draft.SaveAsFile2D = o6.ToArray()
-                    _config.Draft.SaveAsPicture2D = o7.ToArray()
-                    _config.Draft.PrintToFile2D = o8.ToArray()
+                    _config.Draft.SaveAsFile2D = SaveAsFile2DList.ToArray()
+                    _config.Draft.SaveAsPicture2D = SaveAsPicture2DList.ToArray()
+                    _config.Draft.PrintToFile2D = PrintToFile2DList.ToArray()
 
                 Case SolidEdgeFramework.DocumentTypeConstants.igPartDocument, _
                     SolidEdgeFramework.DocumentTypeConstants.igSyncPartDocument
                     If _config.Part Is Nothing Then _config.Part = New ConfigPart
-                    _config.Part.SaveAsFile3D = o3.ToArray()
-                    _config.Part.SaveAsPicture3D = o4.ToArray()
-                    _config.Part.PrintToFile3D = o5.ToArray()
+                    _config.Part.SaveAsFile3D = SaveAsFile3DList.ToArray()
+                    _config.Part.SaveAsPicture3D = SaveAsPicture3DList.ToArray()
+                    _config.Part.PrintToFile3D = PrintToFile3DList.ToArray()
 
                 Case SolidEdgeFramework.DocumentTypeConstants.igWeldmentDocument, _
                 SolidEdgeFramework.DocumentTypeConstants.igWeldmentAssemblyDocument
                     If _config.Weldment Is Nothing Then _config.Weldment = New ConfigWeldment
-                    _config.Weldment.SaveAsFile3D = o3.ToArray()
-                    _config.Weldment.SaveAsPicture3D = o4.ToArray()
-                    _config.Weldment.PrintToFile3D = o5.ToArray()
+                    _config.Weldment.SaveAsFile3D = SaveAsFile3DList.ToArray()
+                    _config.Weldment.SaveAsPicture3D = SaveAsPicture3DList.ToArray()
+                    _config.Weldment.PrintToFile3D = PrintToFile3DList.ToArray()
 
                 Case SolidEdgeFramework.DocumentTypeConstants.igSheetMetalDocument, _
                 SolidEdgeFramework.DocumentTypeConstants.igSyncSheetMetalDocument
                     If _config.Sheetmetal Is Nothing Then _config.Sheetmetal = New ConfigSheetmetal
-                    _config.Sheetmetal.SaveAsFile3D = o3.ToArray()
-                    _config.Sheetmetal.SaveAsPicture3D = o4.ToArray()
-                    _config.Sheetmetal.PrintToFile3D = o5.ToArray()
+                    _config.Sheetmetal.SaveAsFile3D = SaveAsFile3DList.ToArray()
+                    _config.Sheetmetal.SaveAsPicture3D = SaveAsPicture3DList.ToArray()
+                    _config.Sheetmetal.PrintToFile3D = PrintToFile3DList.ToArray()
 
                 Case SolidEdgeFramework.DocumentTypeConstants.igAssemblyDocument, _
                 SolidEdgeFramework.DocumentTypeConstants.igSyncAssemblyDocument
                     If _config.Assembly Is Nothing Then _config.Assembly = New ConfigAssembly
-                    _config.Assembly.SaveAsFile3D = o3.ToArray()
-                    _config.Assembly.SaveAsPicture3D = o4.ToArray()
-                    _config.Assembly.PrintToFile3D = o5.ToArray()
+                    _config.Assembly.SaveAsFile3D = SaveAsFile3DList.ToArray()
+                    _config.Assembly.SaveAsPicture3D = SaveAsPicture3DList.ToArray()
+                    _config.Assembly.PrintToFile3D = PrintToFile3DList.ToArray()
             End Select
 
             ' The getter changes the Config passed to the setter in place and returns that same
@@ -392,7 +392,6 @@ Friend Class KonfigForm
         ' not the order entries were loaded or added.
         Dim lvi As ListViewItem = OutputList.Items.Add(o.Name)
         lvi.Tag = o
-        lvi = Nothing
     End Sub
 
     ''' <summary>
@@ -587,7 +586,7 @@ Friend Class KonfigForm
     ''' Neither OnClose nor OnSave is set, so a new entry does not run automatically until the user
     ''' enables one in its dialog.
     ''' </summary>
-    Private Function DefaultAutoGernerate() As AutoGenerate
+    Private Function DefaultAutoGenerate() As AutoGenerate
         Dim o As New AutoGenerate With {.OnClose = False, .OnSave = False}
         Return o
     End Function
@@ -616,7 +615,7 @@ Friend Class KonfigForm
     ''' AutoGenerate, Target or Usage instance.
     ''' </summary>
     Private Function DefaultSaveAsFile2D() As SaveAsFile2D
-        Dim o As New SaveAsFile2D With {.AutoGenerate = DefaultAutoGernerate(), _
+        Dim o As New SaveAsFile2D With {.AutoGenerate = DefaultAutoGenerate(), _
                                         .DraftOptions = DefaultDraftOptions(), _
                                         .Extension = ".dxf", _
                                         .Target = DefaultTarget(), _
@@ -626,7 +625,7 @@ Friend Class KonfigForm
     End Function
 
     Private Function DefaultSaveAsPicture2D() As SaveAsPicture2D
-        Dim o As New SaveAsPicture2D With {.AutoGenerate = DefaultAutoGernerate(), _
+        Dim o As New SaveAsPicture2D With {.AutoGenerate = DefaultAutoGenerate(), _
                                            .DraftOptions = DefaultDraftOptions(), _
                                            .Extension = ".jpg", _
                                            .Format = FormatEnum.SE, _
@@ -638,7 +637,7 @@ Friend Class KonfigForm
     End Function
 
     Private Function DefaultPrintToFile2D() As PrintToFile2D
-        Dim o As New PrintToFile2D With {.AutoGenerate = DefaultAutoGernerate(), _
+        Dim o As New PrintToFile2D With {.AutoGenerate = DefaultAutoGenerate(), _
                                          .DraftOptions = DefaultDraftOptions(), _
                                          .Extension = ".ps", _
                                          .Format = FormatEnum.SE, _
@@ -650,7 +649,7 @@ Friend Class KonfigForm
     End Function
 
     Private Function DefaultSaveAsFile3D() As SaveAsFile3D
-        Dim o As New SaveAsFile3D With {.AutoGenerate = DefaultAutoGernerate(), _
+        Dim o As New SaveAsFile3D With {.AutoGenerate = DefaultAutoGenerate(), _
                                         .Extension = ".igs", _
                                         .Target = DefaultTarget(), _
                                         .Active = True, _
@@ -660,7 +659,7 @@ Friend Class KonfigForm
     End Function
 
     Private Function DefaultSaveAsPicture3D() As SaveAsPicture3D
-        Dim o As New SaveAsPicture3D With {.AutoGenerate = DefaultAutoGernerate(), _
+        Dim o As New SaveAsPicture3D With {.AutoGenerate = DefaultAutoGenerate(), _
                                            .Extension = ".jpg", _
                                            .Height = -1, _
                                            .Width = -1, _
@@ -672,7 +671,7 @@ Friend Class KonfigForm
     End Function
 
     Private Function DefaultPrintToFile3D() As PrintToFile3D
-        Dim o As New PrintToFile3D With {.AutoGenerate = DefaultAutoGernerate(), _
+        Dim o As New PrintToFile3D With {.AutoGenerate = DefaultAutoGenerate(), _
                                          .Extension = ".ps", _
                                          .Format = FormatEnum.SE, _
                                          .Printername = "", _
@@ -682,7 +681,7 @@ Friend Class KonfigForm
         Return o
     End Function
 
-    Private Sub PARKonfigForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub KonfigForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         KonfigFormLoad()
     End Sub
 
@@ -734,7 +733,7 @@ Friend Class KonfigForm
     ''' <summary>
     ''' A double click edits all selected rows, exactly as the change button does.
     ''' </summary>
-    Private Sub LvOutputs_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles OutputList.DoubleClick
+    Private Sub OutputList_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles OutputList.DoubleClick
         'Wie Klick auf Eintrag Anpassen
         BTNAendern_Click(sender, e)
     End Sub

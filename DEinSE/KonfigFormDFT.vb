@@ -237,7 +237,7 @@ Public Class KonfigFormDFT
         Next
     End Sub
 
-    Private Function DefaultAutoGernerate() As DEinSE.AutoGenerate
+    Private Function DefaultAutoGenerate() As DEinSE.AutoGenerate
         Dim ag As New DEinSE.AutoGenerate()
         ' New jobs do not run automatically on save or close until the user enables it.
         ag.OnClose = False
@@ -264,7 +264,7 @@ Public Class KonfigFormDFT
     ''' </summary>
     Private Function DefaultExportOutput() As DEinSE.SaveAsFile2D
         Dim res As New DEinSE.SaveAsFile2D()
-        res.AutoGenerate = DefaultAutoGernerate()
+        res.AutoGenerate = DefaultAutoGenerate()
         res.DraftOptions = DefaultDraftOptions()
         res.extension = ".dxf"
         res.Target = DefaultTarget()
@@ -275,7 +275,7 @@ Public Class KonfigFormDFT
 
     Private Function DefaultSaveAsPictureOutput() As DEinSE.SaveAsPicture2D
         Dim res As New DEinSE.SaveAsPicture2D()
-        res.AutoGenerate = DefaultAutoGernerate()
+        res.AutoGenerate = DefaultAutoGenerate()
         res.DraftOptions = DefaultDraftOptions()
         res.extension = ".jpg"
         res.format = DEinSE.FormatEnum.SE
@@ -287,7 +287,7 @@ Public Class KonfigFormDFT
 
     Private Function DefaultPrinterOutput() As DEinSE.PrintToFile2D
         Dim res As New DEinSE.PrintToFile2D()
-        res.AutoGenerate = DefaultAutoGernerate()
+        res.AutoGenerate = DefaultAutoGenerate()
         res.DraftOptions = DefaultDraftOptions()
         res.extension = ".ps"
         res.format = DEinSE.FormatEnum.SE

@@ -341,7 +341,6 @@ Public Class PARKonfigForm
         ' config data.
         Dim i As ListViewItem = lvOutputs.Items.Add(o.Name)
         i.Tag = o
-        i = Nothing
 
     End Sub
 
@@ -361,7 +360,7 @@ Public Class PARKonfigForm
     ''' Each call returns new objects, so entries never share an AutoGenerate or Target instance and
     ''' editing one entry does not change another.
     ''' </summary>
-    Private Function DefaultAutoGernerate() As AutoGenerate
+    Private Function DefaultAutoGenerate() As AutoGenerate
         'Standardwerte bei neuem Eintrag
         return New AutoGenerate With {.OnClose = False, .OnSave = False}
     End Function
@@ -371,18 +370,18 @@ Public Class PARKonfigForm
     End Function
     Private Function DefaultExportOutput() As SaveAsFile3D
         'Standardwerte bei neuem Eintrag
-        Return New SaveAsFile3D With  {.AutoGenerate = DefaultAutoGernerate(), .extension = ".igs", .Target = DefaultTarget(), .Active=True}
+        Return New SaveAsFile3D With  {.AutoGenerate = DefaultAutoGenerate(), .extension = ".igs", .Target = DefaultTarget(), .Active=True}
     End Function
     ''' <summary>
     ''' Height and width are set to -1 and dpi to 300 for a new picture entry.
     ''' </summary>
     Private Function DefaultSaveAsPictureOutput() As SaveAsPicture3D
         'Standardwerte bei neuem Eintrag
-        Return New SaveAsPicture3D With  {.AutoGenerate = DefaultAutoGernerate(), .extension = ".jpg", .height = -1, .width = -1, .dpi = 300, .Target = DefaultTarget(), .Active=True}
+        Return New SaveAsPicture3D With  {.AutoGenerate = DefaultAutoGenerate(), .extension = ".jpg", .height = -1, .width = -1, .dpi = 300, .Target = DefaultTarget(), .Active=True}
     End Function
     Private Function DefaultPrinterOutput() As PrintToFile3D
         'Standardwerte bei neuem Eintrag
-        Return New PrintToFile3D With  {.AutoGenerate = DefaultAutoGernerate(), .extension = ".ps", .format = FormatEnum.SE, .printername = "", .Target = DefaultTarget(), .Active=True}
+        Return New PrintToFile3D With  {.AutoGenerate = DefaultAutoGenerate(), .extension = ".ps", .format = FormatEnum.SE, .printername = "", .Target = DefaultTarget(), .Active=True}
     End Function
 
 
