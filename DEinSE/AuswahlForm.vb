@@ -413,15 +413,15 @@ Friend Class AuswahlForm
             If entry.Name.Equals(ident) Then
                 ' This stays True while no entry for selectionName has been found. When it is
                 ' still True after the loop, a new entry is appended.
-                Dim containsSelectionName As Boolean = True
+                Dim selectionNameMissing As Boolean = True
                 For Each item In usageList
                     If selectionName.Equals(item.Id) Then
                         item.Use = entry.Active
-                        containsSelectionName = False
+                        selectionNameMissing = False
                         Exit For
                     End If
                 Next
-                If containsSelectionName Then
+                If selectionNameMissing Then
                     Dim uv As New UsageValue
                     uv.Id = selectionName
                     uv.Use = entry.Active
@@ -576,15 +576,15 @@ Friend Class AuswahlForm
         End If
         ' This stays True until an entry for selectionName is found; the fallback to active
         ' applies only then. Exactly one ListItem is returned in every case.
-        Dim containsSelectionName As Boolean = True
+        Dim selectionNameMissing As Boolean = True
         For Each item In usage
             If selectionName.Equals(item.Id) Then
                 itemList.Add(New ListItem(ident, item.Use))
-                containsSelectionName = False
+                selectionNameMissing = False
                 Exit For
             End If
         Next
-        If containsSelectionName Then
+        If selectionNameMissing Then
             itemList.Add(New ListItem(ident, active))
         End If
         Return itemList
