@@ -70,8 +70,6 @@ Friend Class OutPrintout
 
     Public Sub New()
 
-        'STATE: tested -> ready
-
         MyBase.New()
 
         'Dieser Aufruf ist für Windows Form-Designer erforderlich.
@@ -169,8 +167,6 @@ Friend Class OutPrintout
     ''' Hands the shared translator to both child controls.
     ''' </summary>
     Private Sub ReturnTranslation(ByRef _trans As TranslationClass)
-
-        'STATE: tested -> ready
 
         '_trans setzen
         _trans = trans
