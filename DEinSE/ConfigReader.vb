@@ -209,7 +209,7 @@ Public Class ConfigReader
 		End If
 		' The old file-name choice is rewritten as a placeholder pattern; an unrecognised choice
 		' becomes "".
-		n.Target.FilenameFrom = ConverTargetFilenameFrom(e.Target.FilenameFrom)
+		n.Target.FilenameFrom = ConvertTargetFilenameFrom(e.Target.FilenameFrom)
 
 		If (e.Target.Fixed IsNot Nothing) Then : n.Target.Fixed = New TargetFixed
 			n.Target.Fixed.Directory = e.Target.Fixed.directory
@@ -248,7 +248,7 @@ Public Class ConfigReader
 		If (e.Target.Current IsNot Nothing) Then : n.Target.Current = New TargetCurrent
 			n.Target.Current.Subdir = e.Target.Current.subdir
 		End If
-		n.Target.FilenameFrom = ConverTargetFilenameFrom(e.Target.FilenameFrom)
+		n.Target.FilenameFrom = ConvertTargetFilenameFrom(e.Target.FilenameFrom)
 
 		If (e.Target.Fixed IsNot Nothing) Then : n.Target.Fixed = New TargetFixed
 			n.Target.Fixed.Directory = e.Target.Fixed.directory
@@ -283,7 +283,7 @@ Public Class ConfigReader
 		If (e.Target.Current IsNot Nothing) Then : n.Target.Current = New TargetCurrent
 			n.Target.Current.Subdir = e.Target.Current.subdir
 		End If
-		n.Target.FilenameFrom = ConverTargetFilenameFrom(e.Target.FilenameFrom)
+		n.Target.FilenameFrom = ConvertTargetFilenameFrom(e.Target.FilenameFrom)
 
 		If (e.Target.Fixed IsNot Nothing) Then : n.Target.Fixed = New TargetFixed
 			n.Target.Fixed.Directory = e.Target.Fixed.directory
@@ -319,7 +319,7 @@ Public Class ConfigReader
 		If (e.Target.Current IsNot Nothing) Then : n.Target.Current = New TargetCurrent
 			n.Target.Current.Subdir = e.Target.Current.subdir
 		End If
-		n.Target.FilenameFrom = ConverTargetFilenameFrom(e.Target.FilenameFrom)
+		n.Target.FilenameFrom = ConvertTargetFilenameFrom(e.Target.FilenameFrom)
 
 
 		If (e.Target.Fixed IsNot Nothing) Then : n.Target.Fixed = New TargetFixed
@@ -359,7 +359,7 @@ Public Class ConfigReader
 		If (e.Target.Current IsNot Nothing) Then : n.Target.Current = New TargetCurrent
 			n.Target.Current.Subdir = e.Target.Current.subdir
 		End If
-		n.Target.FilenameFrom = ConverTargetFilenameFrom(e.Target.FilenameFrom)
+		n.Target.FilenameFrom = ConvertTargetFilenameFrom(e.Target.FilenameFrom)
 
 
 		If (e.Target.Fixed IsNot Nothing) Then : n.Target.Fixed = New TargetFixed
@@ -399,7 +399,7 @@ Public Class ConfigReader
 		If (e.Target.Current IsNot Nothing) Then : n.Target.Current = New TargetCurrent
 			n.Target.Current.Subdir = e.Target.Current.subdir
 		End If
-		n.Target.FilenameFrom = ConverTargetFilenameFrom(e.Target.FilenameFrom)
+		n.Target.FilenameFrom = ConvertTargetFilenameFrom(e.Target.FilenameFrom)
 
 		If (e.Target.Fixed IsNot Nothing) Then : n.Target.Fixed = New TargetFixed
 			n.Target.Fixed.Directory = e.Target.Fixed.directory
@@ -417,7 +417,7 @@ Public Class ConfigReader
 	''' Old short forms like "Artikelnr" and "Dokumentnr" expand to the full placeholder names. An
 	''' unknown value or Nothing returns "".
 	''' </summary>
-	Private Function ConverTargetFilenameFrom(filenameFrom As String) As String
+	Private Function ConvertTargetFilenameFrom(filenameFrom As String) As String
 		'		Dateiname
 		'		Dateiname-Revision
 		'		Dateiname-Titel
