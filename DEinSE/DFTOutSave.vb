@@ -134,19 +134,19 @@ Friend Class DFTOutSave
 
 
     Private Function GetConfigFileNameFromRegistry() As String
-        Dim s As String = "Siemens"
+        Dim Vendor As String = "Siemens"
         ' Versions below 219 store their keys under a different vendor name.
         If SEVersion < 219 Then
-            s = "Unigraphics Solutions"
+            Vendor = "Unigraphics Solutions"
             ' Mit dem Release von Solid Edge 20 (abl Version 219 ???) wird Siemens
             ' als Vendorname benutzt.
         End If
         ' The extension keeps its dot, upper-cased. For version 219 and ".dxf" the key is
         ' "Software\Siemens\Solid Edge\Version
         ' 219\FileTypes\SolidEdge.DraftDocument\FileFormats\.DXF\ConfigFile".
-        Dim sub1 As String = "Software\" & s & "\Solid Edge\Version " & SEVersion & "\FileTypes\SolidEdge.DraftDocument\FileFormats\" & CbExtension.Text.ToUpper & "\ConfigFile"
+        Dim KeyPath As String = "Software\" & Vendor & "\Solid Edge\Version " & SEVersion & "\FileTypes\SolidEdge.DraftDocument\FileFormats\" & CbExtension.Text.ToUpper & "\ConfigFile"
         ' Opened read-only. A missing key gives an empty string.
-        Using appKey As RegistryKey = Registry.CurrentUser.OpenSubKey(sub1, False)
+        Using appKey As RegistryKey = Registry.CurrentUser.OpenSubKey(KeyPath, False)
             If appKey Is Nothing Then
                 Return ""
             Else

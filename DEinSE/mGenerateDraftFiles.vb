@@ -56,10 +56,10 @@ Module mGenerateDraftFiles
 
                     If ThisDraft Then
                         Dim target_complete_path As String = Ziel(SEDFTDoc, EO.Target, If(EO.DraftOptions.SaveWithBlattName, SEDFTDoc.ActiveSheet.Name, ""), EO.extension)
-                        Dim success1 As Boolean = ZielLoeschenUndVerzeichnisAnlegen(target_complete_path)
+                        Dim success As Boolean = ZielLoeschenUndVerzeichnisAnlegen(target_complete_path)
                         ' If the old target cannot be removed or the directory cannot be created,
                         ' nothing is saved or recorded.
-                        If success1 Then
+                        If success Then
                             SEDFTDoc.SaveAs(target_complete_path)
                             zusDokuEintragen(target_complete_path, SEDFTDoc, CT)
                         End If
@@ -90,8 +90,7 @@ nächstes_export_objekt:
                         If Not SP.DraftOptions.Blatt = "" And Not zeichenblatt.Name = SP.DraftOptions.Blatt Then
                             GoTo nächstes_bildblatt
                         End If
-                        Dim activsheet As SolidEdgeDraft.Sheet = zeichenblatt
-                        activsheet.Activate()
+                        zeichenblatt.Activate()
                         ' This result is checked per sheet, so false skips only the current sheet,
                         ' not the whole entry.
                         Dim savedraftneu As Boolean = DEinSEModul.DFTRaus(SEDFTDoc, SP.DraftOptions.OnlyIfUptodate, SP.DraftOptions.Blatt)
@@ -151,8 +150,7 @@ nächstes_bild_objekt:
                         If Not Prt.DraftOptions.Blatt = "" And Not zeichenblatt.Name = Prt.DraftOptions.Blatt Then
                             GoTo nächstes_druckblatt
                         End If
-                        Dim activsheet As SolidEdgeDraft.Sheet = zeichenblatt
-                        activsheet.Activate()
+                        zeichenblatt.Activate()
                         Dim savedraftneu As Boolean = DEinSEModul.DFTRaus(SEDFTDoc, Prt.DraftOptions.OnlyIfUptodate, Prt.DraftOptions.Blatt)
                         If Not savedraftneu Then
                             GoTo nächstes_druckblatt
