@@ -43,12 +43,8 @@ Public Class InputBox
                 form.Text = Title
             End If
 
-            Dim gibfrei As DialogResult
-
-            gibfrei = form.ShowDialog()
-
             ' Escape and the close box also give Cancel. Any other result falls through to Nothing.
-            Select Case gibfrei
+            Select Case form.ShowDialog()
                 Case DialogResult.Cancel
                     Return Nothing
                 Case DialogResult.OK
@@ -92,19 +88,15 @@ Public Class InputBox
                 End If
 
                 .Cancel.Visible = MayCancel
-                .controlbox = MayCancel
+                .ControlBox = MayCancel
 
                 If Title Is Nothing Then
                     .Text = Application.ProductName
                 Else
-                    .text = Title
+                    .Text = Title
                 End If
 
-                Dim gibfrei As DialogResult
-
-                gibfrei = .ShowDialog()
-
-                Select Case gibfrei
+                Select Case .ShowDialog()
                     Case DialogResult.Cancel
                         Return Nothing
                     Case DialogResult.OK
@@ -155,11 +147,7 @@ Public Class InputBox
             ' Nothing when no title was given.
             form.Title = Title
 
-            Dim gibfrei As DialogResult
-
-            gibfrei = form.ShowDialog()
-
-            Select Case gibfrei
+            Select Case form.ShowDialog()
                 Case DialogResult.Cancel
                     Return Nothing
                 Case DialogResult.OK
@@ -205,11 +193,7 @@ Public Class InputBox
                 End If
                 .Title = Title
 
-                Dim gibfrei As DialogResult
-
-                gibfrei = form.ShowDialog()
-
-                Select Case gibfrei
+                Select Case form.ShowDialog()
                     Case DialogResult.Cancel
                         Return Nothing
                     Case DialogResult.OK
@@ -272,10 +256,7 @@ Public Class InputBox
                     ' Browsing starts from whatever the text box currently holds.
                     .SelectedPath = Me.TextBox2.Text
 
-                    Dim gibfrei As DialogResult
-                    gibfrei = dialog.ShowDialog
-
-                    Select Case gibfrei
+                    Select Case dialog.ShowDialog
                         Case DialogResult.OK
                             ' On cancel the text box keeps its previous value.
                             TextBox2.Text = dialog.SelectedPath
@@ -307,8 +288,7 @@ Public Class InputBox
                     .Title = Title
 
                     .FileName = Path.GetFileName(TextBox2.Text)
-                    Dim ergebnis As DialogResult = .ShowDialog
-                    If ergebnis = Windows.Forms.DialogResult.OK Then
+                    If .ShowDialog = Windows.Forms.DialogResult.OK Then
                         TextBox2.Text = .FileName
                     Else
                         Exit Sub
