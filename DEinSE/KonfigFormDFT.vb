@@ -266,7 +266,7 @@ Public Class KonfigFormDFT
         Dim res As New DEinSE.SaveAsFile2D()
         res.AutoGenerate = DefaultAutoGenerate()
         res.DraftOptions = DefaultDraftOptions()
-        res.extension = ".dxf"
+        res.Extension = ".dxf"
         res.Target = DefaultTarget()
         ' New jobs are active by default.
         res.Active = True
@@ -277,9 +277,9 @@ Public Class KonfigFormDFT
         Dim res As New DEinSE.SaveAsPicture2D()
         res.AutoGenerate = DefaultAutoGenerate()
         res.DraftOptions = DefaultDraftOptions()
-        res.extension = ".jpg"
-        res.format = DEinSE.FormatEnum.SE
-        res.dpi = 150
+        res.Extension = ".jpg"
+        res.Format = DEinSE.FormatEnum.SE
+        res.DPI = 150
         res.Target = DefaultTarget()
         res.Active = True
         Return res
@@ -289,9 +289,9 @@ Public Class KonfigFormDFT
         Dim res As New DEinSE.PrintToFile2D()
         res.AutoGenerate = DefaultAutoGenerate()
         res.DraftOptions = DefaultDraftOptions()
-        res.extension = ".ps"
-        res.format = DEinSE.FormatEnum.SE
-        res.printername = ""
+        res.Extension = ".ps"
+        res.Format = DEinSE.FormatEnum.SE
+        res.Printername = ""
         res.Target = DefaultTarget()
         res.Active = True
         Return res

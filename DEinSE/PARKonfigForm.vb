@@ -370,18 +370,18 @@ Public Class PARKonfigForm
     End Function
     Private Function DefaultExportOutput() As SaveAsFile3D
         'Standardwerte bei neuem Eintrag
-        Return New SaveAsFile3D With  {.AutoGenerate = DefaultAutoGenerate(), .extension = ".igs", .Target = DefaultTarget(), .Active=True}
+        Return New SaveAsFile3D With  {.AutoGenerate = DefaultAutoGenerate(), .Extension = ".igs", .Target = DefaultTarget(), .Active=True}
     End Function
     ''' <summary>
     ''' Height and width are set to -1 and dpi to 300 for a new picture entry.
     ''' </summary>
     Private Function DefaultSaveAsPictureOutput() As SaveAsPicture3D
         'Standardwerte bei neuem Eintrag
-        Return New SaveAsPicture3D With  {.AutoGenerate = DefaultAutoGenerate(), .extension = ".jpg", .height = -1, .width = -1, .dpi = 300, .Target = DefaultTarget(), .Active=True}
+        Return New SaveAsPicture3D With  {.AutoGenerate = DefaultAutoGenerate(), .Extension = ".jpg", .Height = -1, .Width = -1, .DPI = 300, .Target = DefaultTarget(), .Active=True}
     End Function
     Private Function DefaultPrinterOutput() As PrintToFile3D
         'Standardwerte bei neuem Eintrag
-        Return New PrintToFile3D With  {.AutoGenerate = DefaultAutoGenerate(), .extension = ".ps", .format = FormatEnum.SE, .printername = "", .Target = DefaultTarget(), .Active=True}
+        Return New PrintToFile3D With  {.AutoGenerate = DefaultAutoGenerate(), .Extension = ".ps", .Format = FormatEnum.SE, .Printername = "", .Target = DefaultTarget(), .Active=True}
     End Function
 
 

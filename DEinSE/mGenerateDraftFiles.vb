@@ -33,7 +33,7 @@ Module mGenerateDraftFiles
                     Dim saved As SolidEdgeDraft.Sheet = SEDFTDoc.ActiveSheet
                     ' Only DXF, PDF and DWG targets honour a named sheet. Any other extension is
                     ' saved with whatever sheet is active.
-                    If EO.extension.Equals(".dxf") Or EO.extension.Equals(".pdf") Or EO.extension.Equals(".dwg") Then
+                    If EO.Extension.Equals(".dxf") Or EO.Extension.Equals(".pdf") Or EO.Extension.Equals(".dwg") Then
                         If Not EO.DraftOptions.Blatt.Equals("") Then
                             ThisDraft = False
                             ' Sheets are numbered from 1 and names are compared
@@ -55,7 +55,7 @@ Module mGenerateDraftFiles
                     End If
 
                     If ThisDraft Then
-                        Dim target_complete_path As String = Ziel(SEDFTDoc, EO.Target, If(EO.DraftOptions.SaveWithBlattName, SEDFTDoc.ActiveSheet.Name, ""), EO.extension)
+                        Dim target_complete_path As String = Ziel(SEDFTDoc, EO.Target, If(EO.DraftOptions.SaveWithBlattName, SEDFTDoc.ActiveSheet.Name, ""), EO.Extension)
                         Dim success As Boolean = ZielLoeschenUndVerzeichnisAnlegen(target_complete_path)
                         ' If the old target cannot be removed or the directory cannot be created,
                         ' nothing is saved or recorded.
@@ -97,23 +97,23 @@ nächstes_export_objekt:
                         If Not savedraftneu Then
                             GoTo nächstes_bildblatt
                         End If
-                        Dim BlattDaten As DEinSEModul.Blatt = DEinSEModul.DasBlatt(SEDFTDoc, SP.DraftOptions.Blatt, SP.format)
+                        Dim BlattDaten As DEinSEModul.Blatt = DEinSEModul.DasBlatt(SEDFTDoc, SP.DraftOptions.Blatt, SP.Format)
                         Dim DraftWindow As DEinSEModul.MySheetWindow = DEinSEModul.PrepareSheetWindow(SEDFTDoc, zeichenblatt, BlattDaten.inchWidth, BlattDaten.inchHeight)
 
-                        Dim target_complete_path As String = Ziel(SEDFTDoc, SP.Target, BlattDaten.Blattname, SP.extension)
+                        Dim target_complete_path As String = Ziel(SEDFTDoc, SP.Target, BlattDaten.Blattname, SP.Extension)
                         Dim success As Boolean = ZielLoeschenUndVerzeichnisAnlegen(target_complete_path)
                         If success Then
                             Dim bitsperpixel As Integer
                             ' One bit per pixel gives a pure black-and-white image; otherwise
                             ' 24-bit colour is used.
-                            If SP.black Then
+                            If SP.Black Then
                                 bitsperpixel = 1
                             Else
                                 bitsperpixel = 24
                             End If
                             ' Pixel size is inches times dpi, e.g. 10 × 8 inches at 300 dpi gives
                             ' 3000 × 2400 pixels.
-                            DraftWindow.s.SaveAsImage(target_complete_path, BlattDaten.inchWidth, BlattDaten.inchHeight, SP.dpi, bitsperpixel, SolidEdgeFramework.SeImageQualityType.seImageQualityHigh, False)
+                            DraftWindow.s.SaveAsImage(target_complete_path, BlattDaten.inchWidth, BlattDaten.inchHeight, SP.DPI, bitsperpixel, SolidEdgeFramework.SeImageQualityType.seImageQualityHigh, False)
                             DEinSEModul.zusDokuEintragen(target_complete_path, SEDFTDoc, CT)
                         End If
                         ' The sheet window is reset even when the target could not be prepared,
@@ -136,11 +136,11 @@ nächstes_bild_objekt:
                 ' blatt_zuruecksetzen, including the PDFCreator shortcut.
                 Dim saved As SolidEdgeDraft.Sheet = SEDFTDoc.ActiveSheet
                 Dim w32 As New Win32PrinterSettings
-                Dim DeviceName As String = w32.DeviceName(Prt.printername)
+                Dim DeviceName As String = w32.DeviceName(Prt.Printername)
                 ' With PDFCreator, no sheet name and a .pdf extension, this entry skips the sheet
                 ' loop entirely. No file is written or recorded for it; only the saved sheet is
                 ' restored.
-                If DeviceName = "PDFCreator" And Prt.DraftOptions.Blatt = "" And Prt.extension.ToLower = ".pdf" Then
+                If DeviceName = "PDFCreator" And Prt.DraftOptions.Blatt = "" And Prt.Extension.ToLower = ".pdf" Then
                     'Es wird versucht, das komplette Dokument zu drucken, dann ist der DateiName egal, die Wertnicht vorhanden. 
                     GoTo blatt_zuruecksetzen
                 End If
@@ -155,31 +155,31 @@ nächstes_bild_objekt:
                         If Not savedraftneu Then
                             GoTo nächstes_druckblatt
                         End If
-                        Dim BlattDaten As DEinSEModul.Blatt = DEinSEModul.DasBlatt(SEDFTDoc, Prt.DraftOptions.Blatt, Prt.format)
-                        Dim target_complete_path As String = Ziel(SEDFTDoc, Prt.Target, BlattDaten.Blattname, Prt.extension)
+                        Dim BlattDaten As DEinSEModul.Blatt = DEinSEModul.DasBlatt(SEDFTDoc, Prt.DraftOptions.Blatt, Prt.Format)
+                        Dim target_complete_path As String = Ziel(SEDFTDoc, Prt.Target, BlattDaten.Blattname, Prt.Extension)
                         Dim success As Boolean = ZielLoeschenUndVerzeichnisAnlegen(target_complete_path)
                         If success Then
                             ' Driver names must match exactly. Any other device falls through to
                             ' the plain PrintOut call with the target path.
                             If DeviceName = "Acrobat PDFWriter" Then
-                                Call DEinSE_Print_pdfWriter.pdfWriter(SEDFTDoc, Prt.printername, target_complete_path,
-                                BlattDaten.Orientation, BlattDaten.BlattSize, Prt.black)
+                                Call DEinSE_Print_pdfWriter.pdfWriter(SEDFTDoc, Prt.Printername, target_complete_path,
+                                BlattDaten.Orientation, BlattDaten.BlattSize, Prt.Black)
                             ElseIf DeviceName = "Adobe PDF Converter" Then
-                                Call DEinSE_Print_AdobePDF.AdobePDF(SEDFTDoc, Prt.printername, target_complete_path,
-                                BlattDaten.Orientation, BlattDaten.BlattSize, Prt.black)
+                                Call DEinSE_Print_AdobePDF.AdobePDF(SEDFTDoc, Prt.Printername, target_complete_path,
+                                BlattDaten.Orientation, BlattDaten.BlattSize, Prt.Black)
                             ElseIf DeviceName = "BroadGun pdfMachine" Then
-                                Call DEinSE_Print_pdfMachine.pdfMachine(SEDFTDoc, Prt.printername, target_complete_path,
-                                 BlattDaten.Orientation, BlattDaten.BlattSize, Prt.black)
+                                Call DEinSE_Print_pdfMachine.pdfMachine(SEDFTDoc, Prt.Printername, target_complete_path,
+                                 BlattDaten.Orientation, BlattDaten.BlattSize, Prt.Black)
                             ElseIf DeviceName = "PDFCreator" Then
-                                Call DEinSE_Print_pdfCreator.pdf_Creator(SEDFTDoc, Prt.printername, target_complete_path,
-                                 BlattDaten.Orientation, BlattDaten.BlattSize, Prt.black)
+                                Call DEinSE_Print_pdfCreator.pdf_Creator(SEDFTDoc, Prt.Printername, target_complete_path,
+                                 BlattDaten.Orientation, BlattDaten.BlattSize, Prt.Black)
                             ElseIf DeviceName = "Informatik Image Driver 3.50" Then
-                                Call DEinSE_Print_HSM35.HSM35(SEDFTDoc, Prt.printername, target_complete_path,
-                                BlattDaten.Orientation, BlattDaten.BlattSize, Prt.black)
+                                Call DEinSE_Print_HSM35.HSM35(SEDFTDoc, Prt.Printername, target_complete_path,
+                                BlattDaten.Orientation, BlattDaten.BlattSize, Prt.Black)
                             Else
-                                SEDFTDoc.PrintOut(Prt.printername, 1, BlattDaten.Orientation,
-                                  DEinSEModul.FormatKonstante(Prt.printername, BlattDaten.BlattSize), 1.0, True, target_complete_path, 2, ,
-                                  Prt.black)
+                                SEDFTDoc.PrintOut(Prt.Printername, 1, BlattDaten.Orientation,
+                                  DEinSEModul.FormatKonstante(Prt.Printername, BlattDaten.BlattSize), 1.0, True, target_complete_path, 2, ,
+                                  Prt.Black)
                             End If
                             ' The file is recorded once the target was prepared, whichever driver
                             ' branch ran.

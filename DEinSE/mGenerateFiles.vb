@@ -30,46 +30,46 @@ Module mGenerateFiles
         If DEC Is Nothing Then Exit Sub
 
         ' get document type config to generate
-        Dim cmdo As Object = Nothing
+        Dim DocConfig As Object = Nothing
         ' The ordered and synchronous variants share one config section. Any document type not
-        ' listed leaves cmdo Nothing, which ends the run at the check below.
+        ' listed leaves DocConfig Nothing, which ends the run at the check below.
         Select Case SEDoc.Type
             Case SolidEdgeFramework.DocumentTypeConstants.igPartDocument
-                cmdo = DEC.Part
+                DocConfig = DEC.Part
             Case SolidEdgeFramework.DocumentTypeConstants.igSyncPartDocument
-                cmdo = DEC.Part
+                DocConfig = DEC.Part
             Case SolidEdgeFramework.DocumentTypeConstants.igWeldmentDocument
-                cmdo = DEC.Weldment
+                DocConfig = DEC.Weldment
             Case SolidEdgeFramework.DocumentTypeConstants.igWeldmentAssemblyDocument
-                cmdo = DEC.Weldment
+                DocConfig = DEC.Weldment
             Case SolidEdgeFramework.DocumentTypeConstants.igSheetMetalDocument
-                cmdo = DEC.Sheetmetal
+                DocConfig = DEC.Sheetmetal
             Case SolidEdgeFramework.DocumentTypeConstants.igSyncSheetMetalDocument
-                cmdo = DEC.Sheetmetal
+                DocConfig = DEC.Sheetmetal
             Case SolidEdgeFramework.DocumentTypeConstants.igAssemblyDocument
-                cmdo = DEC.Assembly
+                DocConfig = DEC.Assembly
             Case SolidEdgeFramework.DocumentTypeConstants.igSyncAssemblyDocument
-                cmdo = DEC.Assembly
+                DocConfig = DEC.Assembly
         End Select
 
         'does export config exist?
         Debug.WriteLine("Checking Config")
-        If cmdo Is Nothing Then Exit Sub
+        If DocConfig Is Nothing Then Exit Sub
         Debug.WriteLine("Checking Export")
-        ' cmdo is late-bound, so SaveAsFile3D, SaveAsPicture3D and PrintToFile3D are only resolved at run time.
-        If cmdo.SaveAsFile3D IsNot Nothing Then
+        ' DocConfig is late-bound, so SaveAsFile3D, SaveAsPicture3D and PrintToFile3D are only resolved at run time.
+        If DocConfig.SaveAsFile3D IsNot Nothing Then
             Debug.WriteLine("Checking ExportOutput")
-            For Each EX In cmdo.SaveAsFile3D
+            For Each EX In DocConfig.SaveAsFile3D
                 Debug.WriteLine("Checking DoIt Parameters")
                 If DEinSEModul.DoIt(Verwendet(EX.Usage, EX.Active, Auswahl), EX.AutoGenerate.OnSave, EX.AutoGenerate.OnClose, SEDoc, EX.AutoGenerate.FFreleased, EX.AutoGenerate.FFfixed, CT) Then
                     Debug.WriteLine("Checking Target")
-                    Ziel = DEinSEModul.Ziel(SEDoc, EX.Target, "", EX.extension)
+                    Ziel = DEinSEModul.Ziel(SEDoc, EX.Target, "", EX.Extension)
                     Debug.WriteLine("Preparing Target")
                     If DEinSEModul.ZielLoeschenUndVerzeichnisAnlegen(Ziel) Then
                         Debug.WriteLine("Doing save to " & Ziel)
                         Try
                             'Export durchführen
-                            If EX.extension.StartsWith(".dxf") Then
+                            If EX.Extension.StartsWith(".dxf") Then
                                 'Sondersaves
                                 If SEDoc.Type = SolidEdgeFramework.DocumentTypeConstants.igSheetMetalDocument Or _
                                   SEDoc.Type = SolidEdgeFramework.DocumentTypeConstants.igSyncSheetMetalDocument Then
@@ -100,7 +100,7 @@ Module mGenerateFiles
                                 ' Extensions are compared with String.Equals, which is exact and
                                 ' case-sensitive. ".pdf (3d)" is the only key that passes True as
                                 ' the third SaveAs argument.
-                                If EX.extension.Equals(".pdf (3d)") Then
+                                If EX.Extension.Equals(".pdf (3d)") Then
                                     SEDoc.SaveAs(Ziel, , True)
                                 Else
                                     SEDoc.SaveAs(Ziel, , False)
@@ -118,10 +118,10 @@ Module mGenerateFiles
         End If
 
         'Abspeichern als Bild -----------------------------------------------------------------------------------------------------------------------------------------------------
-        If cmdo.SaveAsPicture3D IsNot Nothing Then
-            For Each IMG In cmdo.SaveAsPicture3D
+        If DocConfig.SaveAsPicture3D IsNot Nothing Then
+            For Each IMG In DocConfig.SaveAsPicture3D
                 If DEinSEModul.DoIt(Verwendet(IMG.Usage, IMG.Active, Auswahl), IMG.AutoGenerate.OnSave, IMG.AutoGenerate.OnClose, SEDoc, IMG.AutoGenerate.FFreleased, IMG.AutoGenerate.FFfixed, CT) Then
-                    Ziel = DEinSEModul.Ziel(SEDoc, IMG.Target, "", IMG.extension)
+                    Ziel = DEinSEModul.Ziel(SEDoc, IMG.Target, "", IMG.Extension)
                     If DEinSEModul.ZielLoeschenUndVerzeichnisAnlegen(Ziel) Then
                         'Ansichtsparameter
                         ' Sichtbarkeit der Flächen
@@ -156,14 +156,14 @@ Module mGenerateFiles
                         SEView.Fit()
                         ' Inches are pixels divided by dpi, e.g. 1600 px at 200 dpi gives 8
                         ' inches. A dpi of 0 yields an infinite size.
-                        Dim BildBreiteInch As Double = CDbl(IMG.width) / CDbl(IMG.dpi)
-                        Dim BildHoeheInch As Double = CDbl(IMG.height) / CDbl(IMG.dpi)
+                        Dim BildBreiteInch As Double = CDbl(IMG.Width) / CDbl(IMG.DPI)
+                        Dim BildHoeheInch As Double = CDbl(IMG.Height) / CDbl(IMG.DPI)
                         ' A width or height of -1 means the window's own size in that direction,
                         ' scaled by the same dpi.
-                        If IMG.width = -1 Then BildBreiteInch = SEWindow.Width / CDbl(IMG.dpi)
-                        If IMG.height = -1 Then BildHoeheInch = SEWindow.Height / CDbl(IMG.dpi)
+                        If IMG.Width = -1 Then BildBreiteInch = SEWindow.Width / CDbl(IMG.DPI)
+                        If IMG.Height = -1 Then BildHoeheInch = SEWindow.Height / CDbl(IMG.DPI)
 
-                        SEView.SaveAsImage(Ziel, BildBreiteInch, BildHoeheInch, , IMG.dpi, mask, 3, False)
+                        SEView.SaveAsImage(Ziel, BildBreiteInch, BildHoeheInch, , IMG.DPI, mask, 3, False)
                         DEinSEModul.zusDokuEintragen(Ziel, SEDoc, CT)
 
                         ' Sichtbarkeit der Ebenen wieder herstellen -------
@@ -176,22 +176,22 @@ Module mGenerateFiles
             Next
         End If
         'Ausdrucken ---------------------------------------------------------------------------------------------------------------------------------------------------------------------
-        If cmdo.PrintToFile3D IsNot Nothing Then
-            For Each PRT In cmdo.PrintToFile3D
+        If DocConfig.PrintToFile3D IsNot Nothing Then
+            For Each PRT In DocConfig.PrintToFile3D
                 If DoIt(Verwendet(PRT.Usage, PRT.Active, Auswahl), PRT.AutoGenerate.OnSave, PRT.AutoGenerate.OnClose, SEDoc, PRT.AutoGenerate.FFreleased, PRT.AutoGenerate.FFfixed, CT) Then
-                    Ziel = DEinSEModul.Ziel(SEDoc, PRT.Target, "", PRT.extension)
+                    Ziel = DEinSEModul.Ziel(SEDoc, PRT.Target, "", PRT.Extension)
                     If DEinSEModul.ZielLoeschenUndVerzeichnisAnlegen(Ziel) Then
                         'Papierdaten gesetzt durch Comboboxauswahl Orientation / Size
                         'Hat oberste Priorität, ist für Bogenkarton unbedingt erforderlich
                         Dim Printersettings As Win32PrinterSettings = New Win32PrinterSettings
                         ' The driver string returned here selects which output routine is used
                         ' below.
-                        Dim ActPrinterDriver As String = Printersettings.DeviceName(PRT.printername)
+                        Dim ActPrinterDriver As String = Printersettings.DeviceName(PRT.Printername)
                         Dim Blatt As DEinSEModul.Blatt
                         ' Landscape is set before the format lookup, because the whole Blatt is
                         ' passed in and replaced by the result.
                         Blatt.Orientation = vbPRORLandscape
-                        Blatt = DEinSEModul.DINFormatNachInch(Blatt, PRT.format)
+                        Blatt = DEinSEModul.DINFormatNachInch(Blatt, PRT.Format)
                         'Sichtbarkeit der Flächen
                         'Coplanar face = false ' 24
                         'Reference Plane = alle aus ' 200 bit
@@ -218,27 +218,27 @@ Module mGenerateFiles
                         ' plain PrintOut into Ziel.
                         If ActPrinterDriver = "Acrobat PDFWriter" Then
 
-                            pdfWriter(SEDoc, PRT.printername, Ziel, Blatt.Orientation, Blatt.BlattSize, PRT.black)
+                            pdfWriter(SEDoc, PRT.Printername, Ziel, Blatt.Orientation, Blatt.BlattSize, PRT.Black)
 
                         ElseIf ActPrinterDriver = "Adobe PDF Converter" Then
 
-                            AdobePDF(SEDoc, PRT.printername, Ziel, Blatt.Orientation, Blatt.BlattSize, PRT.black)
+                            AdobePDF(SEDoc, PRT.Printername, Ziel, Blatt.Orientation, Blatt.BlattSize, PRT.Black)
 
                         ElseIf ActPrinterDriver = "BroadGun pdfMachine" Then
 
-                            pdfMachine(SEDoc, PRT.printername, Ziel, Blatt.Orientation, Blatt.BlattSize, PRT.black)
+                            pdfMachine(SEDoc, PRT.Printername, Ziel, Blatt.Orientation, Blatt.BlattSize, PRT.Black)
 
                         ElseIf ActPrinterDriver = "PDFCreator" Then
 
-                            pdf_Creator(SEDoc, PRT.printername, Ziel, Blatt.Orientation, Blatt.BlattSize, PRT.black)
+                            pdf_Creator(SEDoc, PRT.Printername, Ziel, Blatt.Orientation, Blatt.BlattSize, PRT.Black)
 
                         ElseIf ActPrinterDriver = "Informatik Image Driver 3.50" Then
 
-                            HSM35(SEDoc, PRT.printername, Ziel, Blatt.Orientation, Blatt.BlattSize, PRT.black)
+                            HSM35(SEDoc, PRT.Printername, Ziel, Blatt.Orientation, Blatt.BlattSize, PRT.Black)
 
                         Else
                             ' Generic path: the document prints straight to the file Ziel.
-                            SEDoc.PrintOut(PRT.printername, 1, Blatt.Orientation, DEinSEModul.FormatKonstante(PRT.printername, Blatt.BlattSize), 1.0, True, Ziel, 2, , PRT.black)
+                            SEDoc.PrintOut(PRT.Printername, 1, Blatt.Orientation, DEinSEModul.FormatKonstante(PRT.Printername, Blatt.BlattSize), 1.0, True, Ziel, 2, , PRT.Black)
                         End If
 
                         DEinSEModul.zusDokuEintragen(Ziel, SEDoc, CT)
