@@ -362,7 +362,7 @@ Public Class PARKonfigForm
     ''' </summary>
     Private Function DefaultAutoGenerate() As AutoGenerate
         'Standardwerte bei neuem Eintrag
-        return New AutoGenerate With {.OnClose = False, .OnSave = False}
+        Return New AutoGenerate With {.OnClose = False, .OnSave = False}
     End Function
     Private Function DefaultTarget() As Target
         'Standardwerte bei neuem Eintrag
@@ -370,18 +370,18 @@ Public Class PARKonfigForm
     End Function
     Private Function DefaultExportOutput() As SaveAsFile3D
         'Standardwerte bei neuem Eintrag
-        Return New SaveAsFile3D With  {.AutoGenerate = DefaultAutoGenerate(), .Extension = ".igs", .Target = DefaultTarget(), .Active=True}
+        Return New SaveAsFile3D With {.AutoGenerate = DefaultAutoGenerate(), .Extension = ".igs", .Target = DefaultTarget(), .Active = True}
     End Function
     ''' <summary>
     ''' Height and width are set to -1 and dpi to 300 for a new picture entry.
     ''' </summary>
     Private Function DefaultSaveAsPictureOutput() As SaveAsPicture3D
         'Standardwerte bei neuem Eintrag
-        Return New SaveAsPicture3D With  {.AutoGenerate = DefaultAutoGenerate(), .Extension = ".jpg", .Height = -1, .Width = -1, .DPI = 300, .Target = DefaultTarget(), .Active=True}
+        Return New SaveAsPicture3D With {.AutoGenerate = DefaultAutoGenerate(), .Extension = ".jpg", .Height = -1, .Width = -1, .DPI = 300, .Target = DefaultTarget(), .Active = True}
     End Function
     Private Function DefaultPrinterOutput() As PrintToFile3D
         'Standardwerte bei neuem Eintrag
-        Return New PrintToFile3D With  {.AutoGenerate = DefaultAutoGenerate(), .Extension = ".ps", .Format = FormatEnum.SE, .Printername = "", .Target = DefaultTarget(), .Active=True}
+        Return New PrintToFile3D With {.AutoGenerate = DefaultAutoGenerate(), .Extension = ".ps", .Format = FormatEnum.SE, .Printername = "", .Target = DefaultTarget(), .Active = True}
     End Function
 
 
@@ -395,7 +395,7 @@ Public Class PARKonfigForm
         BTNOK.Text = trans.late(193, "OK")
         BTNAbbruch.Text = trans.late(192, "Abbruch")
         BTNNeu.Text = trans.late(5, "Eintrag neu")
-        BTNAendern.text = trans.late(6, "Eintrag ändern")
+        BTNAendern.Text = trans.late(6, "Eintrag ändern")
         ColumnHeader1.Text = trans.late(7, "Name")
         BTNLoeschen.Text = trans.late(8, "Eintrag löschen")
         Me.Text = trans.late(9, "Einstellen")
