@@ -192,11 +192,9 @@ Partial Public Class DEinSEAddin
     Public Sub OnConnectToEnvironment(ByVal EnvCatID As String, ByVal EnvironmentDispatch As Object, ByVal FirstTime As Boolean) Implements ISolidEdgeAddIn.OnConnectToEnvironment
         Try
             theEnvCatID = EnvCatID
-            Dim a As Reflection.Assembly = Reflection.Assembly.GetExecutingAssembly
-            Dim AssemblyPath As String = a.Location
-            AssemblyPath = Path.GetDirectoryName(AssemblyPath) & "\Icons.dll"
-            If File.Exists(AssemblyPath) Then
-                ResourceHandle = api_LoadLibrary(AssemblyPath)
+            Dim IconsPath As String = Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly.Location) & "\Icons.dll"
+            If File.Exists(IconsPath) Then
+                ResourceHandle = api_LoadLibrary(IconsPath)
                 DEinSEModul.GetDesignFromRegistry()
                 ' Design is compared with the translated names, so the check depends on the
                 ' current language. Any unknown value falls back to 101.
@@ -225,7 +223,7 @@ Partial Public Class DEinSEAddin
                     End Select
                 Next
             Else
-                MsgBox("No Icons " & AssemblyPath, MsgBoxStyle.Critical, "DEinSE OnConnectToEnvironment")
+                MsgBox("No Icons " & IconsPath, MsgBoxStyle.Critical, "DEinSE OnConnectToEnvironment")
             End If
         Catch ex As Exception
             MsgBox(ex.ToString, MsgBoxStyle.Critical, "DEinSE OnConnectToEnvironment")
