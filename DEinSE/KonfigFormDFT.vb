@@ -246,16 +246,16 @@ Public Class KonfigFormDFT
     End Function
 
     Private Function DefaultDraftOptions() As DEinSE.DraftOptions
-        Dim ag As New DEinSE.DraftOptions()
-        ag.Blatt = ""
-        ag.OnlyIfUptodate = True
-        Return ag
+        Dim res As New DEinSE.DraftOptions()
+        res.Blatt = ""
+        res.OnlyIfUptodate = True
+        Return res
     End Function
 
     Private Function DefaultTarget() As DEinSE.Target
-        Dim ag As New DEinSE.Target()
-        ag.Current = New DEinSE.TargetCurrent()
-        Return ag
+        Dim res As New DEinSE.Target()
+        res.Current = New DEinSE.TargetCurrent()
+        Return res
     End Function
 
     ''' <summary>
