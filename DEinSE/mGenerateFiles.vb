@@ -156,12 +156,12 @@ Module mGenerateFiles
                         SEView.Fit()
                         ' Inches are pixels divided by dpi, e.g. 1600 px at 200 dpi gives 8
                         ' inches. A dpi of 0 yields an infinite size.
-                        Dim BildBreiteInch As Double = CDbl(IMG.Width) / CDbl(IMG.DPI)
-                        Dim BildHoeheInch As Double = CDbl(IMG.Height) / CDbl(IMG.DPI)
+                        Dim BildBreiteInch As Double = IMG.Width / IMG.DPI
+                        Dim BildHoeheInch As Double = IMG.Height / IMG.DPI
                         ' A width or height of -1 means the window's own size in that direction,
                         ' scaled by the same dpi.
-                        If IMG.Width = -1 Then BildBreiteInch = SEWindow.Width / CDbl(IMG.DPI)
-                        If IMG.Height = -1 Then BildHoeheInch = SEWindow.Height / CDbl(IMG.DPI)
+                        If IMG.Width = -1 Then BildBreiteInch = SEWindow.Width / IMG.DPI
+                        If IMG.Height = -1 Then BildHoeheInch = SEWindow.Height / IMG.DPI
 
                         SEView.SaveAsImage(Ziel, BildBreiteInch, BildHoeheInch, , IMG.DPI, mask, 3, False)
                         DEinSEModul.zusDokuEintragen(Ziel, SEDoc, CT)
