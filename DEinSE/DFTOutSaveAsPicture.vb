@@ -52,7 +52,7 @@ Friend Class DFTOutSaveAsPicture
         End With
     End Sub
 
-    Private Sub CbExtension_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
+    Private Sub Extension_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles Extension.SelectedIndexChanged
         ' Strips the leading dot, e.g. ".jpg" gives "jpg". The label is replaced only if it does
         ' not already contain that name, so a user label mentioning it is kept.

@@ -74,7 +74,7 @@ Public Class TargetControl
         SESubDirectory.Enabled = SEBased.Checked
     End Sub
 
-    Private Sub Current_CheckedChanged(sender As Object, e As EventArgs) Handles SEBased.CheckedChanged
+    Private Sub SEBased_CheckedChanged(sender As Object, e As EventArgs) Handles SEBased.CheckedChanged
         EnableControls()
     End Sub
 
