@@ -482,7 +482,7 @@ Friend Module DEinSEModul
     ''' The active sheet window and what PrepareSheetWindow changes in it.
     ''' </summary>
     Friend Structure MySheetWindow
-        Dim s As SolidEdgeDraft.SheetWindow
+        Dim Window As SolidEdgeDraft.SheetWindow
         Dim Sheet As SolidEdgeDraft.Sheet
         Dim ZoomLevel As Double
     End Structure
@@ -492,17 +492,17 @@ Friend Module DEinSEModul
     ''' </summary>
     Friend Function PrepareSheetWindow(ByVal SEDFTDoc As SolidEdgeDraft.DraftDocument, ByVal Sheet As SolidEdgeDraft.Sheet, ByVal inchWidth As Double, ByVal inchHeight As Double) As MySheetWindow
         Dim w As MySheetWindow
-        w.s = SEApp.ActiveWindow
-        w.Sheet = w.s.ActiveSheet
-        w.ZoomLevel = w.s.ZoomLevel
-        w.s.ActiveSheet = Sheet
-        w.s.Fit()
+        w.Window = SEApp.ActiveWindow
+        w.Sheet = w.Window.ActiveSheet
+        w.ZoomLevel = w.Window.ZoomLevel
+        w.Window.ActiveSheet = Sheet
+        w.Window.Fit()
         Return w
     End Function
 
     Friend Sub ResetSheetWindow(ByVal w As MySheetWindow)
-        w.s.ActiveSheet = w.Sheet
-        w.s.ZoomLevel = w.ZoomLevel
+        w.Window.ActiveSheet = w.Sheet
+        w.Window.ZoomLevel = w.ZoomLevel
     End Sub
 
     ''' <summary>

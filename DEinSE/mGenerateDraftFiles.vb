@@ -113,7 +113,7 @@ nächstes_export_objekt:
                             End If
                             ' Pixel size is inches times dpi, e.g. 10 × 8 inches at 300 dpi gives
                             ' 3000 × 2400 pixels.
-                            DraftWindow.s.SaveAsImage(target_complete_path, BlattDaten.inchWidth, BlattDaten.inchHeight, SP.DPI, bitsperpixel, SolidEdgeFramework.SeImageQualityType.seImageQualityHigh, False)
+                            DraftWindow.Window.SaveAsImage(target_complete_path, BlattDaten.inchWidth, BlattDaten.inchHeight, SP.DPI, bitsperpixel, SolidEdgeFramework.SeImageQualityType.seImageQualityHigh, False)
                             DEinSEModul.zusDokuEintragen(target_complete_path, SEDFTDoc, CT)
                         End If
                         ' The sheet window is reset even when the target could not be prepared,
